@@ -20,6 +20,21 @@ Namespace SYVEZA
         ''' compiled apart from that class.
         ''' </summary>
         Property Destination As FtInDraw.DestinationType
+        Property BaseUnits As FtInConverter.BaseUnit
+        Property DecimalPlaces As Integer
+        Property DisplayUnits As FtInConverter.FtInUnits
+        Property FractionalAccuracy As FtInConverter.Denominators
+        Property ShowDash As Boolean
+        Property ShowMMSeparator As Boolean
+        Property ShowUnits As Boolean
+        Property BackColor As Color
+        Property FillColor As Color
+        Property Margin As Single
+        Property Landscape As Boolean
+        Property ScreenScaleFactor As Single
+        Property Units As GraphicsUnit
+        ReadOnly Property IsMirroredX As Boolean
+        Sub MirrorX()
         Property Canvas As System.Drawing.Graphics
         ReadOnly Property CanvasBounds As RectangleF
         ReadOnly Property CanvasWidthHeightRatio As Single
@@ -131,6 +146,11 @@ Namespace SYVEZA
         Function CalculateTextWidth(ByVal text As String) As Single
         Function CalculateTextWidth(ByVal text As String, ByVal f As Font) As Single
         Function CalculateDimTextWidth(ByVal text As String) As Single
+        Function GetBaselineOffset(ByVal f As Font) As Single
+        Function GetTextAscent(ByVal f As Font) As Single
+        Function GetTextDescent(ByVal f As Font) As Single
+        Function CalculateTextExtents(ByVal text As String, ByVal origin As PointF, ByVal rotation As Single) As Tuple(Of PointF, PointF, PointF, PointF)
+        Function CalculatePrinterLineHeight(ByVal drawingHeight As Single, ByVal drawingWidth As Single, ByVal desiredRealWorldSize As Single) As Single
         Function CalculateTextBounds(ByVal text As String) As SizeF
         Function CalculateTextBounds(ByVal text As String, ByVal f As Font) As SizeF
         Sub DrawText(ByVal text As String, ByVal origin As PointF)
@@ -138,6 +158,8 @@ Namespace SYVEZA
         Sub DrawText(ByVal text As String, ByVal x As Single, ByVal y As Single)
         Sub DrawText(ByVal text As String, ByVal x As Single, ByVal y As Single, ByVal rotation As Single)
         Property DimSettings As IDimensionSettings
+        Property LastDimPoint1 As PointF
+        Property LastDimPoint2 As PointF
         ''' <summary>
         ''' The text argument defaults to Nothing, so implementations must accept Nothing for it.
         ''' </summary>
