@@ -509,12 +509,14 @@ Namespace SYVEZA
         End Sub
 
         ''' <summary>
-        ''' Measures on a bitmap in the drawing's units. Without a font (DxfTextSettings has none
-        ''' until FontName or FontSize is set) the TextSettings' name and size are used.
+        ''' Measures at 100 pixels to the em on a bitmap (a DXF has no device) and scales to the
+        ''' font's size, read as drawing units. Without a font (DxfTextSettings has none until
+        ''' FontName or FontSize is set) the TextSettings' name and size are used.
         ''' </summary>
         Private Function MeasureText(ByVal text As String, ByVal f As Font) As SizeF
-            measureGraphics.PageUnit = Units
-            Return measureGraphics.MeasureString(text, If(f, New Font(TextSettings.FontName, TextSettings.FontSize, TextSettings.FontStyle, Units)))
+            If f Is Nothing Then f = New Font(TextSettings.FontName, TextSettings.FontSize, TextSettings.FontStyle, Units)
+            Dim size = measureGraphics.MeasureString(text, New Font(f.FontFamily, 100, f.Style, GraphicsUnit.Pixel))
+            Return New SizeF(size.Width * f.Size / 100, size.Height * f.Size / 100)
         End Function
 
         ''' <summary>
