@@ -10,7 +10,7 @@ Public Class FtInComboBox
 
     Private WithEvents LeftBox As New FtInTextBox
     Private WithEvents RightBox As New FtInTextBox
-    Private WithEvents DropButton As New Button
+    Private WithEvents DropButton As New Label ' takes no focus, so opening the list leaves the boxes alone
     Private WithEvents List As New FtInListBox
     Private popup As PopupWindow
 
@@ -21,7 +21,6 @@ Public Class FtInComboBox
     Public Sub New()
         MyBase.New()
         DropButton.Width = SystemInformation.VerticalScrollBarWidth
-        DropButton.TabStop = False
         List.IntegralHeight = False
         Me.Controls.AddRange({LeftBox, RightBox, DropButton})
         Me.Size = New Size(150, LeftBox.PreferredHeight)
@@ -183,6 +182,7 @@ Public Class FtInComboBox
         End If
         List.Size = New Size(Width, Math.Max(1, Math.Min(List.Items.Count, 8)) * List.ItemHeight + 4)
         popup = New PopupWindow(List)
+        popup.Font = Font
         popup.Show(Me, New Point(0, Height))
     End Sub
 
