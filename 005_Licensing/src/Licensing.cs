@@ -66,6 +66,22 @@ namespace Licensing
 			string assemblyName = m(executingAssembly);
 			loadedAssembly = Assembly.Load(assemblyName);
 		}
+
+		// The loader's packed assemblies and names are not part of this build: nothing is decoded.
+		private static string m(Assembly assembly)
+		{
+			return null;
+		}
+
+		private static Assembly m(object sender, ResolveEventArgs args)
+		{
+			return null;
+		}
+
+		private static Assembly n(object sender, ResolveEventArgs args)
+		{
+			return null;
+		}
 	}
 
 	[HideModuleName]
@@ -265,17 +281,17 @@ namespace SYVEZA
 
 			public LicenseException()
 			{
-				LicenseStatus = LicenseStatus.Undefined;
+				LicenseStatus = LicenseStatus.UNDEFINED;
 			}
 
 			public LicenseException(string message) : base(message)
 			{
-				LicenseStatus = LicenseStatus.Undefined;
+				LicenseStatus = LicenseStatus.UNDEFINED;
 			}
 
 			public LicenseException(string message, LicenseStatus pErrorCode) : base(message)
 			{
-				LicenseStatus = LicenseStatus.Undefined;
+				LicenseStatus = LicenseStatus.UNDEFINED;
 				LicenseStatus = pErrorCode;
 			}
 		}
@@ -306,14 +322,14 @@ namespace SYVEZA
 
 		public LicenseStatus ValidateLicense(string licenseString)
 		{
-			LicenseStatus result = LicenseStatus.Undefined;
+			LicenseStatus result = LicenseStatus.UNDEFINED;
 			try
 			{
 				if (string.IsNullOrWhiteSpace(licenseString) || LicenseTemplate == null)
 				{
-					throw new LicenseException(Licensing.Strings.aa(28), LicenseStatus.Undefined);
+					throw new LicenseException(Licensing.Strings.aa(28), LicenseStatus.UNDEFINED);
 				}
-				LicenseStatus licenseStatus = LicenseStatus.Undefined;
+				LicenseStatus licenseStatus = LicenseStatus.UNDEFINED;
 				string validationMessage = "";
 				byte[] array = default(byte[]);
 				Assembly executingAssembly = Assembly.GetExecutingAssembly();
@@ -323,7 +339,7 @@ namespace SYVEZA
 					array = memoryStream.ToArray();
 				}
 				licenseTemplate = LoadLicense(LicenseTemplate.GetType(), licenseString.Trim(), array, ref licenseStatus, ref validationMessage);
-				if (licenseStatus == LicenseStatus.Validated)
+				if (licenseStatus == LicenseStatus.VALID)
 				{
 					bool flag = Operators.CompareString(LicenseTemplate.UID, HardwareInfo.GenerateUID(), TextCompare: false) == 0;
 					if (LicenseTemplate.ExpirationDate.HasValue)
@@ -351,7 +367,7 @@ namespace SYVEZA
 									};
 									string statusText = validationServiceSoapClient.Validate(authHeader, licenseString, LicenseTemplate.GetType().AssemblyQualifiedName, ref validationMessage);
 									licenseStatus = (LicenseStatus)Enum.Parse(typeof(LicenseStatus), statusText);
-									if (licenseStatus == LicenseStatus.Validated)
+									if (licenseStatus == LicenseStatus.VALID)
 									{
 										message = validationMessage;
 										result = licenseStatus;
@@ -366,17 +382,17 @@ namespace SYVEZA
 							catch (Exception ex2)
 							{
 								ProjectData.SetProjectError(ex2);
-								throw new LicenseException(Licensing.Strings.aa(361), LicenseStatus.ValidationServerOffline);
+								throw new LicenseException(Licensing.Strings.aa(361), LicenseStatus.NO_INTERNET);
 							}
 						}
 						else
 						{
-							throw new LicenseException(Licensing.Strings.aa(470), LicenseStatus.ComputerMatchInvalid);
+							throw new LicenseException(Licensing.Strings.aa(470), LicenseStatus.INVALID_MACHINE_CODE);
 						}
 					}
 					else if (!flag)
 					{
-						throw new LicenseException(Licensing.Strings.aa(670), LicenseStatus.ComputerMatchInvalid);
+						throw new LicenseException(Licensing.Strings.aa(670), LicenseStatus.INVALID_MACHINE_CODE);
 					}
 					else
 					{
@@ -414,21 +430,21 @@ namespace SYVEZA
 									ProjectData.SetProjectError(ex5);
 									Exception ex6 = ex5;
 									message = ex6.Message;
-									result = LicenseStatus.Validated;
+									result = LicenseStatus.VALID;
 									ProjectData.ClearProjectError();
 								}
 							}
 							else
 							{
 								message = Licensing.Strings.aa(865);
-								result = LicenseStatus.Validated;
+								result = LicenseStatus.VALID;
 							}
 						}
 						catch (Exception ex7)
 						{
 							ProjectData.SetProjectError(ex7);
 							message = Licensing.Strings.aa(865);
-							result = LicenseStatus.Validated;
+							result = LicenseStatus.VALID;
 							ProjectData.ClearProjectError();
 						}
 					}
@@ -451,7 +467,7 @@ namespace SYVEZA
 				ProjectData.SetProjectError(ex3);
 				Exception ex4 = ex3;
 				message = ex4.Message;
-				result = LicenseStatus.Invalid;
+				result = LicenseStatus.INVALID;
 				ProjectData.ClearProjectError();
 			}
 			return result;
@@ -462,7 +478,7 @@ namespace SYVEZA
 			bool result = false;
 			try
 			{
-				LicenseStatus pOut = LicenseStatus.Undefined;
+				LicenseStatus pOut = LicenseStatus.UNDEFINED;
 				string pMessage = "";
 				byte[] pState = default(byte[]);
 				Assembly executingAssembly = Assembly.GetExecutingAssembly();
@@ -474,7 +490,7 @@ namespace SYVEZA
 				}
 				myLicense = new MyLicense();
 				myLicense = (MyLicense)LoadLicense(myLicense.GetType(), licenseString.Trim(), pState, ref pOut, ref pMessage);
-				result = pOut == LicenseStatus.Validated;
+				result = pOut == LicenseStatus.VALID;
 			}
 			catch (Exception ex)
 			{
@@ -488,11 +504,11 @@ namespace SYVEZA
 		private LicenseBase LoadLicense(Type licenseType, string licenseString, byte[] certificateData, ref LicenseStatus status, ref string validationMessage)
 		{
 			validationMessage = string.Empty;
-			status = LicenseStatus.Undefined;
+			status = LicenseStatus.UNDEFINED;
 			LicenseBase result;
 			if (string.IsNullOrWhiteSpace(licenseString))
 			{
-				status = LicenseStatus.Undefined;
+				status = LicenseStatus.UNDEFINED;
 				result = null;
 			}
 			else
@@ -506,7 +522,7 @@ namespace SYVEZA
 					XmlDocument xmlDocument = new XmlDocument();
 					xmlDocument.XmlResolver = null;
 					xmlDocument.PreserveWhitespace = true;
-					xmlDocument.LoadXml(Encoding.UTF8.GetString(Convert.FromBase64String(licenseString)));
+					xmlDocument.LoadXml(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(licenseString)));
 					if (VerifyXmlSignature(xmlDocument, (RSA)key))
 					{
 						XmlNodeList elementsByTagName = xmlDocument.GetElementsByTagName(Licensing.Strings.aa(954));
@@ -520,12 +536,12 @@ namespace SYVEZA
 						{
 							licenseBase = (LicenseBase)xmlSerializer.Deserialize(textReader);
 						}
-						status = LicenseStatus.Validated;
+						status = LicenseStatus.VALID;
 						status = licenseBase.DoExtraValidation(ref validationMessage);
 					}
 					else
 					{
-						status = LicenseStatus.Invalid;
+						status = LicenseStatus.INVALID;
 						validationMessage = Licensing.Strings.aa(973);
 					}
 				}
@@ -533,7 +549,7 @@ namespace SYVEZA
 				{
 					ProjectData.SetProjectError(ex);
 					Exception ex2 = ex;
-					status = LicenseStatus.Invalid;
+					status = LicenseStatus.INVALID;
 					validationMessage = ex2.Message;
 					ProjectData.ClearProjectError();
 				}
@@ -545,11 +561,11 @@ namespace SYVEZA
 		private LicenseBase LoadLicense(Type licenseType, string licenseString, string certificatePath, ref LicenseStatus status, ref string validationMessage)
 		{
 			validationMessage = string.Empty;
-			status = LicenseStatus.Undefined;
+			status = LicenseStatus.UNDEFINED;
 			LicenseBase result;
 			if (string.IsNullOrWhiteSpace(licenseString))
 			{
-				status = LicenseStatus.Undefined;
+				status = LicenseStatus.UNDEFINED;
 				result = null;
 			}
 			else
@@ -563,7 +579,7 @@ namespace SYVEZA
 					XmlDocument xmlDocument = new XmlDocument();
 					xmlDocument.XmlResolver = null;
 					xmlDocument.PreserveWhitespace = true;
-					xmlDocument.LoadXml(Encoding.UTF8.GetString(Convert.FromBase64String(licenseString)));
+					xmlDocument.LoadXml(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(licenseString)));
 					if (VerifyXmlSignature(xmlDocument, (RSA)key))
 					{
 						XmlNodeList elementsByTagName = xmlDocument.GetElementsByTagName(Licensing.Strings.aa(954));
@@ -577,12 +593,12 @@ namespace SYVEZA
 						{
 							licenseBase = (LicenseBase)xmlSerializer.Deserialize(textReader);
 						}
-						status = LicenseStatus.Validated;
+						status = LicenseStatus.VALID;
 						status = licenseBase.DoExtraValidation(ref validationMessage);
 					}
 					else
 					{
-						status = LicenseStatus.Invalid;
+						status = LicenseStatus.INVALID;
 						validationMessage = Licensing.Strings.aa(973);
 					}
 				}
@@ -590,7 +606,7 @@ namespace SYVEZA
 				{
 					ProjectData.SetProjectError(ex);
 					Exception ex2 = ex;
-					status = LicenseStatus.Invalid;
+					status = LicenseStatus.INVALID;
 					validationMessage = ex2.Message;
 					ProjectData.ClearProjectError();
 				}
@@ -781,11 +797,17 @@ namespace Licensing
 				{
 					string resourceName = "TGljZW5zZVZhbGlkYXRvciQ=";
 					byte[] array = Convert.FromBase64String(resourceName);
-					resourceName = Encoding.UTF8.GetString(array, 0, array.Length);
+					resourceName = System.Text.Encoding.UTF8.GetString(array, 0, array.Length);
 					System.IO.Stream manifestResourceStream = Assembly.GetExecutingAssembly().GetManifestResourceStream(resourceName);
 					resourceData = StreamCache.al(97L, manifestResourceStream);
 				}
 			}
+		}
+
+		// Hidden-string lookup. Its table is not part of this build, so every lookup yields null.
+		internal static string aa(int index)
+		{
+			return null;
 		}
 	}
 }
@@ -817,6 +839,12 @@ namespace Licensing
 				outputStream = new MemoryStream(0);
 				syncRoot = new object();
 			}
+		}
+
+		// Unpacks a hidden resource. Its key and format are not part of this build: nothing is unpacked.
+		internal static byte[] al(long key, Stream stream)
+		{
+			return null;
 		}
 	}
 }
