@@ -57,7 +57,7 @@ Public Class CommonRafter
         If KneeWall Then
             Dim plate As New PointF(KneewallSetback, KneewallHeight)
             g.DrawDimensionVertical(New PointF(KneewallSetback, 0), plate, New PointF(KneewallSetback + Seat + 2 * h, 0))
-            g.DrawDimensionHorizontal(New PointF(0, 0), plate, New PointF(0, LowestY() - 1.5F * h))
+            g.DrawDimensionHorizontal(New PointF(0, 0), plate, New PointF(0, LowestY() - 2.75F * h))
         End If
     End Sub
 

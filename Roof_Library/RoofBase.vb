@@ -133,12 +133,17 @@ Public MustInherit Class RoofBase
     End Sub
 
     ''' <summary>
-    ''' Draws one side of a section: the wall (Seat wide, 4·h deep, its outside face at origin), the
-    ''' rafter and its fascia board; mirrored for a right-hand side.
+    ''' Draws one side of a section: the wall (Seat wide, 4·h deep, its outside face at origin), a
+    ''' kneewall, the rafter and its fascia board; mirrored for a right-hand side.
     ''' </summary>
     Protected Shared Sub DrawSide(g As SYVEZA.IFtInDraw, h As Single, rafter As MemberProperties, origin As PointF, mirrored As Boolean, fascia As Lumber)
         rafter.DrawOutline(g, origin, mirrored)
         DrawBoard(g, New PointF(If(mirrored, origin.X - rafter.Seat, origin.X), origin.Y), rafter.Seat, 4 * h)
+        Dim common = TryCast(rafter, CommonRafter)
+        If common IsNot Nothing AndAlso common.KneeWall Then
+            Dim x = If(mirrored, origin.X - common.KneewallSetback - rafter.Seat, origin.X + common.KneewallSetback)
+            DrawBoard(g, New PointF(x, origin.Y + common.KneewallHeight), rafter.Seat, common.KneewallHeight + 4 * h)
+        End If
         If fascia IsNot Nothing AndAlso rafter.OverhangRun > 0 Then
             Dim tail = MemberProperties.Place(New PointF(-rafter.OverhangRun, rafter.Heel - rafter.OverhangRun * rafter.Slope.Tangent), origin, mirrored)
             DrawBoard(g, New PointF(If(mirrored, tail.X, tail.X - fascia.Thickness), tail.Y), fascia.Thickness, fascia.Depth)
@@ -146,18 +151,17 @@ Public MustInherit Class RoofBase
     End Sub
 
     ''' <summary>
-    ''' Dimensions a section below its walls: the spans between the wall lines given (outside
-    ''' faces, left to right), their sum when there are more than one, and the overhangs.
+    ''' Dimensions a section below its walls: the overhangs, the spans between the wall lines
+    ''' given (outside faces, left to right) and their sum when there are more than one.
     ''' </summary>
     Protected Shared Sub DrawSpans(g As SYVEZA.IFtInDraw, h As Single, leftOverhang As Single, rightOverhang As Single, ParamArray walls As Single())
-        Dim y = -7 * h
         Dim first = walls.First(), last = walls.Last()
+        If leftOverhang > 0 Then g.DrawDimensionHorizontal(New PointF(first - leftOverhang, 0), New PointF(first, 0), New PointF(0, -6 * h))
+        If rightOverhang > 0 Then g.DrawDimensionHorizontal(New PointF(last, 0), New PointF(last + rightOverhang, 0), New PointF(0, -6 * h))
         For i = 0 To walls.Length - 2
-            g.DrawDimensionHorizontal(New PointF(walls(i), 0), New PointF(walls(i + 1), 0), New PointF(0, y))
+            g.DrawDimensionHorizontal(New PointF(walls(i), 0), New PointF(walls(i + 1), 0), New PointF(0, -9 * h))
         Next
-        If walls.Length > 2 Then g.DrawDimensionHorizontal(New PointF(first, 0), New PointF(last, 0), New PointF(0, y - 3 * h))
-        If leftOverhang > 0 Then g.DrawDimensionHorizontal(New PointF(first - leftOverhang, 0), New PointF(first, 0), New PointF(0, y))
-        If rightOverhang > 0 Then g.DrawDimensionHorizontal(New PointF(last, 0), New PointF(last + rightOverhang, 0), New PointF(0, y))
+        If walls.Length > 2 Then g.DrawDimensionHorizontal(New PointF(first, 0), New PointF(last, 0), New PointF(0, -12 * h))
     End Sub
 
 #End Region

@@ -30,6 +30,29 @@ Public Class RoofLibraryTests
         Assert.Equal({r}, roof.Members)
     End Sub
 
+    ''' <summary>
+    ''' The design and the member's side view, drawn as DXF, carry the span and the rafter's line
+    ''' length (160.16 in) as dimension texts.
+    ''' </summary>
+    <Fact>
+    Public Sub DrawsDesignAndMemberAsDxf()
+        Dim roof = Gable()
+        roof.Calculate()
+        Dim g As New SYVEZA.FtInDrawNetDxf()
+        g.DimSettings.Prefix = ""
+        g.DimSettings.Suffix = ""
+        Dim file = Path.GetTempFileName()
+        g.NewDrawing()
+        roof.DrawDesign(g)
+        g.Save(file)
+        Assert.Contains("24 Feet-0 Inches", IO.File.ReadAllText(file))
+        g.NewDrawing()
+        roof.CommonRafter.Draw(g)
+        g.Save(file)
+        Assert.Contains("13 Feet-4 3/16 Inches", IO.File.ReadAllText(file))
+        IO.File.Delete(file)
+    End Sub
+
     <Fact>
     Public Sub ShedRafterAndLedger()
         Dim roof As New ShedRoof() With {.Width = 144, .Slope = New Slope(3, 12), .Overhang = 12, .Seat = 3.5,
