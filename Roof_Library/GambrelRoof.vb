@@ -125,7 +125,9 @@ Public Class GambrelRoof
         UpperHeight *= factor
         LowerWidth *= factor
         UpperWidth *= factor
-        ScaleLumber(factor, Purlin, LowerRafter.Lumber, UpperRafter.Lumber)
+        Purlin = Scaled(Purlin, factor)
+        LowerRafter.Lumber = Scaled(LowerRafter.Lumber, factor)
+        UpperRafter.Lumber = Scaled(UpperRafter.Lumber, factor)
     End Sub
 
     ''' <summary>

@@ -89,16 +89,19 @@ Public MustInherit Class RoofBase
         Spacing *= factor
         LastCommon *= factor
         LastCommonMinor *= factor
-        ScaleLumber(factor, FasciaBoard, RidgeBoard, CommonRafter.Lumber)
+        FasciaBoard = Scaled(FasciaBoard, factor)
+        RidgeBoard = Scaled(RidgeBoard, factor)
+        CommonRafter.Lumber = Scaled(CommonRafter.Lumber, factor)
     End Sub
 
-    Protected Shared Sub ScaleLumber(factor As Single, ParamArray boards As Lumber())
-        For Each board In boards
-            If board Is Nothing Then Continue For
-            board.Thickness *= factor
-            board.Depth *= factor
-        Next
-    End Sub
+    ''' <summary>
+    ''' A new board of the same name with its sizes multiplied by factor (a new one, so a board
+    ''' shared by two inputs is not scaled twice).
+    ''' </summary>
+    Protected Shared Function Scaled(board As Lumber, factor As Single) As Lumber
+        If board Is Nothing Then Return Nothing
+        Return New Lumber(board.Name, board.Thickness * factor, board.Depth * factor)
+    End Function
 
     ''' <summary>
     ''' Throws ArgumentException when a width or slope is 0 or less.

@@ -124,7 +124,8 @@ Public Class SaltboxRoof
         RearHeel *= factor
         RearSeat *= factor
         RearKneewallSetback *= factor
-        ScaleLumber(factor, RearRafter.Lumber, RearFasciaBoard)
+        RearRafter.Lumber = Scaled(RearRafter.Lumber, factor)
+        RearFasciaBoard = Scaled(RearFasciaBoard, factor)
     End Sub
 
     ''' <summary>

@@ -34,7 +34,7 @@ Public Class ShedRoof
 
     Protected Overrides Sub ScaleLengths(factor As Single)
         MyBase.ScaleLengths(factor)
-        ScaleLumber(factor, Ledger)
+        Ledger = Scaled(Ledger, factor)
     End Sub
 
     ''' <summary>
