@@ -491,8 +491,8 @@ Public Class FtInConverter
             feetNumber = (CType(numberStr, Double) * 12)
         End If
 
-        'Get the inches portion 
-        inchFractionDisplay = LTrim(Right(value, lenOfString - posOfChar))
+        'Get the inches portion, after " Feet"
+        inchFractionDisplay = LTrim(Right(value, lenOfString - posOfChar - If(posOfChar = 0, 0, 4)))
 
         'Obtain length of this portion
         lenOfString = Len(inchFractionDisplay)
