@@ -549,7 +549,7 @@ Namespace SYVEZA
         End Function
 
         Public Function CalculateDimTextWidth(ByVal text As String) As Single Implements IFtInDraw.CalculateDimTextWidth
-            Return MeasureText(text, DimSettings.Font).Width
+            Return MeasureText(text, If(DimSettings.Font, New Font(DimSettings.FontName, DimSettings.FontSize, DimSettings.FontStyle, Units))).Width
         End Function
 
         Public Function CalculateTextBounds(ByVal text As String) As SizeF Implements IFtInDraw.CalculateTextBounds
@@ -957,6 +957,17 @@ Namespace SYVEZA
                                New netDxf.Entities.LinearDimension(a, b, offset, angle, StyleSnapshot()),
                                New netDxf.Entities.AlignedDimension(a, b, offset, StyleSnapshot()))
             dimension.UserText = DimSettings.Prefix & If(String.IsNullOrEmpty(text), FTInConverter.FormatForDisplay(dimension.Measurement), text) & DimSettings.Suffix
+
+            ' Text that does not fit between the extension lines (measured with "<" and ">" for the
+            ' arrows, as FtInDraw does) goes past the arrow at the end TextAltHorizontalPosition
+            ' names: the first for Left, else the second.
+            Dim width = CalculateDimTextWidth("<" & dimension.UserText & ">")
+            If DimSettings.ForceTextOutside OrElse dimension.Measurement <= width Then
+                Dim atFirst = DimSettings.TextAltHorizontalPosition = IDimensionSettings.HorizontalPosition.Left
+                Dim textEnd = If(atFirst, LastDimPoint1, LastDimPoint2)
+                Dim outward = LinearMath.DegreesDistance(LinearMath.AngleOfLine(If(atFirst, LastDimPoint2, LastDimPoint1), textEnd), DimSettings.ArrowSize + width / 2)
+                dimension.TextReferencePoint = ToDxf(New PointF(textEnd.X + outward.X, textEnd.Y + outward.Y))
+            End If
             AddEntity(dimension, LineColor)
 
             ' The extension lines and text reach past the dimension line, away from the points.

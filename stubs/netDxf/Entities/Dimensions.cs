@@ -17,6 +17,9 @@ namespace netDxf.Entities
         /// <summary>Text written in place of the measurement; null writes the measurement.</summary>
         public string UserText { get; set; }
 
+        /// <summary>Where the middle of the text goes; null puts it over the middle of the dimension line.</summary>
+        public Vector2? TextReferencePoint { get; set; }
+
         public abstract double Measurement { get; }
 
         internal override TextStyle TextStyleUsed => Style.TextStyle;
@@ -86,7 +89,8 @@ namespace netDxf.Entities
             double reading = (Rotation % 180 + 180) % 180;
             if (reading > 90) reading -= 180;
             string text = UserText ?? Style.DimPrefix + Math.Round(Measurement, Style.LengthPrecision).ToString(CultureInfo.InvariantCulture) + Style.DimSuffix;
-            WriteText(w, text, (d1 + d2) * 0.5 + Vector2.Polar(reading + 90) * Scaled(Style.TextOffset), reading, TextAlignment.BaselineCenter);
+            if (TextReferencePoint is Vector2 at) WriteText(w, text, at, reading, TextAlignment.MiddleCenter);
+            else WriteText(w, text, (d1 + d2) * 0.5 + Vector2.Polar(reading + 90) * Scaled(Style.TextOffset), reading, TextAlignment.BaselineCenter);
         }
 
         static Vector2 Foot(Vector2 p, Vector2 onLine, Vector2 n) => p + n * (onLine - p).Dot(n);
