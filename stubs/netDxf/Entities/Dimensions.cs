@@ -78,8 +78,8 @@ namespace netDxf.Entities
             Vector2 d1 = Foot(FirstReferencePoint, onLine, n), d2 = Foot(SecondReferencePoint, onLine, n);
 
             AciColor extColor = Resolve(Style.ExtLineColor);
-            if (!Style.ExtLine1Off) WriteExtension(w, FirstReferencePoint, d1, extColor);
-            if (!Style.ExtLine2Off) WriteExtension(w, SecondReferencePoint, d2, extColor);
+            if (!Style.ExtLine1Off) WriteExtension(w, FirstReferencePoint, d1, n, extColor);
+            if (!Style.ExtLine2Off) WriteExtension(w, SecondReferencePoint, d2, n, extColor);
             w.Line(d1, d2, Resolve(Style.DimLineColor));
             WriteArrow(w, d1, d1 - d2, Style.DimArrow1);
             WriteArrow(w, d2, d2 - d1, Style.DimArrow2);
@@ -95,10 +95,11 @@ namespace netDxf.Entities
 
         static Vector2 Foot(Vector2 p, Vector2 onLine, Vector2 n) => p + n * (onLine - p).Dot(n);
 
-        /// <summary>From a gap past the measured point to a little beyond the dimension line.</summary>
-        void WriteExtension(DxfWriter w, Vector2 point, Vector2 foot, AciColor color)
+        /// <summary>From a gap past the measured point to a little beyond the dimension line (along
+        /// normal when the point lies on that line).</summary>
+        void WriteExtension(DxfWriter w, Vector2 point, Vector2 foot, Vector2 normal, AciColor color)
         {
-            Vector2 dir = (foot - point).Unit;
+            Vector2 dir = (foot - point).Length > 0 ? (foot - point).Unit : normal;
             w.Line(point + dir * Scaled(Style.ExtLineOffset), foot + dir * Scaled(Style.ExtLineExtend), color);
         }
     }
