@@ -18,8 +18,6 @@ namespace netDxf
         /// <summary>Drawing units, written as $INSUNITS.</summary>
         public DrawingUnits InsUnits { get; set; } = DrawingUnits.Unitless;
 
-        public IReadOnlyList<EntityObject> Entities => entities;
-
         public void AddEntity(EntityObject entity) => entities.Add(entity);
 
         public bool Save(string file)
