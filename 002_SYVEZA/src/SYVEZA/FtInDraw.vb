@@ -3061,7 +3061,7 @@ Namespace SYVEZA
                 End Select
 
             End If
-            If startPoint.X <= endPoint.Y AndAlso dimLineOffset < 0 Then
+            If startPoint.X <= endPoint.X AndAlso dimLineOffset < 0 Then
                 Dim h As Single = ext1Length
                 Me.ext1Length = Me.ext2Length
                 Me.ext2Length = h
