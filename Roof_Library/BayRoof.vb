@@ -124,7 +124,7 @@ Public Class BayRoof
         g.DrawDimensionHorizontal(New PointF(-f2, -p), New PointF(f2, -p), New PointF(0, -p - o - 3 * h))
         g.DrawDimensionHorizontal(New PointF(-top, 0), New PointF(top, 0), New PointF(0, 3 * h))
         g.DrawDimensionVertical(New PointF(f2, -p), New PointF(foot, 0), New PointF(eaveFoot + 3 * h, 0))
-        g.DrawDimensionVertical(New PointF(f2, -p - o), New PointF(f2, -p), New PointF(eaveFoot + 3 * h, 0))
+        g.DrawDimensionVertical(New PointF(-f2, -p - o), New PointF(-f2, -p), New PointF(-eaveFoot - 3 * h, 0))
         g.DrawText("Bay Roof   " & Slope.ToString() & ", bay angle " & BayAngle.ToString("0.##") & "°, top " &
                    g.FTInConverter.FormatForDisplay(RidgeHeight) & " above the plate", -xb, p / 2 + 3 * h)
     End Sub

@@ -83,8 +83,8 @@ Public MustInherit Class JackRafter
     Protected Overrides Function TextLines(g As SYVEZA.IFtInDraw) As List(Of String)
         Dim lines = MyBase.TextLines(g)
         If SideCutAngle > 0 Then lines.Add("Side cut: " & SideCutAngle.ToString("0.00") & "°")
-        lines.Add("Jacks " & g.FTInConverter.FormatForDisplay(Spacing) & " on centre from the " & If(FromLastCommon, "last common", "corner") &
-                  ", lengths " & If(LengthsIncludeOverhang, "with", "without") & " overhang:")
+        lines.Add("Jacks " & g.FTInConverter.FormatForDisplay(Spacing) & " on centre from the " & If(FromLastCommon, If(CutAtFoot, "intersect", "last common"), "corner") &
+                  If(OverhangRun > 0, ", lengths " & If(LengthsIncludeOverhang, "with", "without") & " overhang", "") & ":")
         For i = 0 To Positions.Count - 1
             lines.Add((i + 1).ToString() & ":  at " & g.FTInConverter.FormatForDisplay(Positions(i)) & "   length " & g.FTInConverter.FormatForDisplay(Lengths(i)))
         Next

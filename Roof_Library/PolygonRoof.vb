@@ -91,8 +91,8 @@ Public Class PolygonRoof
 
     ''' <summary>
     ''' The plan: the walls, the dashed eaves, hips and commons to the apex and the jacks on every
-    ''' side, with a side, the diameter across the flats (or flat to corner for an odd number of
-    ''' sides), the diameter across the corners (even) and the overhang dimensioned.
+    ''' side, with a side, the diameter across the flats (flat to corner for an odd number of sides)
+    ''' and the overhang dimensioned, and both diameters written above.
     ''' </summary>
     Public Overrides Sub DrawDesign(g As SYVEZA.IFtInDraw)
         Dim n = NumberOfSides, r = Width / 2, o = Overhang
@@ -123,7 +123,6 @@ Public Class PolygonRoof
         g.DrawDimensionVertical(New PointF(0, -r - o), New PointF(0, -r), New PointF(outerEave + 3 * h, 0))
         If n Mod 2 = 0 Then
             g.DrawDimensionVertical(New PointF(0, -r), New PointF(0, r), New PointF(outerEave + 6 * h, 0))
-            g.DrawDimensionAligned(walls(n \ 2), walls(0), 3 * h)
         Else
             g.DrawDimensionVertical(New PointF(0, -r), New PointF(0, outer), New PointF(outerEave + 6 * h, 0))
         End If
