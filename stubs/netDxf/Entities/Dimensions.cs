@@ -17,6 +17,9 @@ namespace netDxf.Entities
         /// <summary>Text written in place of the measurement; null writes the measurement.</summary>
         public string UserText { get; set; }
 
+        /// <summary>Where the middle of the text goes; null puts it over the middle of the dimension line.</summary>
+        public Vector2? TextReferencePoint { get; set; }
+
         public abstract double Measurement { get; }
 
         internal override TextStyle TextStyleUsed => Style.TextStyle;
@@ -75,8 +78,8 @@ namespace netDxf.Entities
             Vector2 d1 = Foot(FirstReferencePoint, onLine, n), d2 = Foot(SecondReferencePoint, onLine, n);
 
             AciColor extColor = Resolve(Style.ExtLineColor);
-            if (!Style.ExtLine1Off) WriteExtension(w, FirstReferencePoint, d1, extColor);
-            if (!Style.ExtLine2Off) WriteExtension(w, SecondReferencePoint, d2, extColor);
+            if (!Style.ExtLine1Off) WriteExtension(w, FirstReferencePoint, d1, n, extColor);
+            if (!Style.ExtLine2Off) WriteExtension(w, SecondReferencePoint, d2, n, extColor);
             w.Line(d1, d2, Resolve(Style.DimLineColor));
             WriteArrow(w, d1, d1 - d2, Style.DimArrow1);
             WriteArrow(w, d2, d2 - d1, Style.DimArrow2);
@@ -86,15 +89,17 @@ namespace netDxf.Entities
             double reading = (Rotation % 180 + 180) % 180;
             if (reading > 90) reading -= 180;
             string text = UserText ?? Style.DimPrefix + Math.Round(Measurement, Style.LengthPrecision).ToString(CultureInfo.InvariantCulture) + Style.DimSuffix;
-            WriteText(w, text, (d1 + d2) * 0.5 + Vector2.Polar(reading + 90) * Scaled(Style.TextOffset), reading, TextAlignment.BaselineCenter);
+            if (TextReferencePoint is Vector2 at) WriteText(w, text, at, reading, TextAlignment.MiddleCenter);
+            else WriteText(w, text, (d1 + d2) * 0.5 + Vector2.Polar(reading + 90) * Scaled(Style.TextOffset), reading, TextAlignment.BaselineCenter);
         }
 
         static Vector2 Foot(Vector2 p, Vector2 onLine, Vector2 n) => p + n * (onLine - p).Dot(n);
 
-        /// <summary>From a gap past the measured point to a little beyond the dimension line.</summary>
-        void WriteExtension(DxfWriter w, Vector2 point, Vector2 foot, AciColor color)
+        /// <summary>From a gap past the measured point to a little beyond the dimension line (along
+        /// normal when the point lies on that line).</summary>
+        void WriteExtension(DxfWriter w, Vector2 point, Vector2 foot, Vector2 normal, AciColor color)
         {
-            Vector2 dir = (foot - point).Unit;
+            Vector2 dir = (foot - point).Length > 0 ? (foot - point).Unit : normal;
             w.Line(point + dir * Scaled(Style.ExtLineOffset), foot + dir * Scaled(Style.ExtLineExtend), color);
         }
     }
