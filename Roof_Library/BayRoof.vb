@@ -93,7 +93,8 @@ Public Class BayRoof
     Protected Overrides Sub ScaleLengths(factor As Single)
         MyBase.ScaleLengths(factor)
         Projection *= factor
-        ScaleLumber(factor, Ledger, BayHipRafter.Lumber)
+        Ledger = Scaled(Ledger, factor)
+        BayHipRafter.Lumber = Scaled(BayHipRafter.Lumber, factor)
     End Sub
 
     ''' <summary>

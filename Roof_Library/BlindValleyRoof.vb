@@ -87,7 +87,7 @@ Public Class BlindValleyRoof
 
     Protected Overrides Sub ScaleLengths(factor As Single)
         MyBase.ScaleLengths(factor)
-        ScaleLumber(factor, BlindValleyPlate.Lumber)
+        BlindValleyPlate.Lumber = Scaled(BlindValleyPlate.Lumber, factor)
     End Sub
 
     ''' <summary>

@@ -109,7 +109,7 @@ Public Class HipRoof
 
     Protected Overrides Sub ScaleLengths(factor As Single)
         MyBase.ScaleLengths(factor)
-        ScaleLumber(factor, HipRafter.Lumber)
+        HipRafter.Lumber = Scaled(HipRafter.Lumber, factor)
     End Sub
 
     ''' <summary>

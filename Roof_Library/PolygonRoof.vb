@@ -86,7 +86,7 @@ Public Class PolygonRoof
 
     Protected Overrides Sub ScaleLengths(factor As Single)
         MyBase.ScaleLengths(factor)
-        ScaleLumber(factor, PolygonHipRafter.Lumber)
+        PolygonHipRafter.Lumber = Scaled(PolygonHipRafter.Lumber, factor)
     End Sub
 
     ''' <summary>

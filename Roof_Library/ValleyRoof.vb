@@ -129,7 +129,7 @@ Public Class ValleyRoof
     Protected Overrides Sub ScaleLengths(factor As Single)
         MyBase.ScaleLengths(factor)
         MinorWidth *= factor
-        ScaleLumber(factor, LongValleyRafter.Lumber)
+        LongValleyRafter.Lumber = Scaled(LongValleyRafter.Lumber, factor)
     End Sub
 
     ''' <summary>
