@@ -40,6 +40,30 @@ Public Class RoofLibraryPart2Tests
     End Sub
 
     ''' <summary>
+    ''' The plan holds the span and the hip-end run; the jacks' view lists every jack's length.
+    ''' </summary>
+    <Fact>
+    Public Sub DrawsPlanAndJackLengthsAsDxf()
+        Dim roof = Hip(288, 12)
+        roof.Calculate()
+        Dim g As New SYVEZA.FtInDrawNetDxf()
+        g.DimSettings.Prefix = ""
+        g.DimSettings.Suffix = ""
+        Dim file = Path.GetTempFileName()
+        g.NewDrawing()
+        roof.DrawDesign(g)
+        g.Save(file)
+        Assert.Contains("24 Feet-0 Inches", IO.File.ReadAllText(file))
+        Assert.Contains("12 Feet-0 Inches", IO.File.ReadAllText(file))
+        g.NewDrawing()
+        roof.HipJackRafterMain.Draw(g)
+        g.Save(file)
+        Dim text = IO.File.ReadAllText(file)
+        Assert.All(roof.HipJackRafterMain.Lengths, Sub(length) Assert.Contains("length " & g.FTInConverter.FormatForDisplay(length), text))
+        IO.File.Delete(file)
+    End Sub
+
+    ''' <summary>
     ''' 6/12 main, 12/12 end: the ridge ends Re = 144·6/12 = 72 from the end wall, the hip runs
     ''' √(144² + 72²) = 161.0 in plan at a slope of 72/161.0, the end overhang is 6.
     ''' </summary>
