@@ -54,8 +54,7 @@ Public MustInherit Class JackRafter
         LengthsIncludeOverhang = includeOverhang
         Dim tolerance = spacing / 1000
         Dim start = If(lastCommon, zoneEnd)
-        Dim first = If(fromLastCommon, If(start > zoneEnd, Math.Floor((start - zoneEnd) / spacing) + 1, 1), 1)
-        Dim n = first
+        Dim n = If(fromLastCommon AndAlso start > zoneEnd, Math.Floor((start - zoneEnd) / spacing) + 1, 1)
         Do
             Dim p = CSng(If(fromLastCommon, start - n * spacing, n * spacing))
             If If(fromLastCommon, p <= tolerance, p >= zoneEnd - tolerance) Then Exit Do
