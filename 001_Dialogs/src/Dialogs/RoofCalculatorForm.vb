@@ -1,8 +1,8 @@
 Option Explicit On
 
-Imports FileDlgExtenders
+Imports FileDialogExtenders
 Imports System.Runtime.InteropServices
-Imports LicenseActivator
+Imports SYVEZA.LicenseActivator
 Imports Roof_Library.MemberProperties
 
 Namespace Dialogs
@@ -56,9 +56,9 @@ Public Class RoofCalculatorForm
     ''' This box is built in code, not by the designer, with inches as the base unit and four
     ''' decimal places. It starts disabled.
     ''' </summary>
-    Private WithEvents FtInTextLastCommon As New SYVEZA.FtInTextBox() With {.BaseUnits = SYVEZA.FtInConverter.BaseUnit.Inches, _
+    Private WithEvents FtInTextLastCommon As New SYVEZA.FtInTextBox() With {.BaseUnits = SYVEZA.FtInConverter.BaseUnit.InchBase, _
                                                          .DecimalPlaces = 4, _
-                                                         .DisplayUnits = SYVEZA.FtInConverter.FtInUnits.WhqApo, _
+                                                         .DisplayUnits = SYVEZA.FtInConverter.FtInUnits.FractionalFeetInches, _
                                                          .ShowDash = True, _
                                                          .ShowMMSeparator = True, _
                                                          .ShowUnits = True, _
@@ -70,9 +70,9 @@ Public Class RoofCalculatorForm
     ''' Same set-up as FtInTextLastCommon, kept separate so the minor side can be edited apart from
     ''' the major side.
     ''' </summary>
-    Private WithEvents FtInTextLastCommonMinor As New SYVEZA.FtInTextBox() With {.BaseUnits = SYVEZA.FtInConverter.BaseUnit.Inches, _
+    Private WithEvents FtInTextLastCommonMinor As New SYVEZA.FtInTextBox() With {.BaseUnits = SYVEZA.FtInConverter.BaseUnit.InchBase, _
                                                          .DecimalPlaces = 4, _
-                                                         .DisplayUnits = SYVEZA.FtInConverter.FtInUnits.WhqApo, _
+                                                         .DisplayUnits = SYVEZA.FtInConverter.FtInUnits.FractionalFeetInches, _
                                                          .ShowDash = True, _
                                                          .ShowMMSeparator = True, _
                                                          .ShowUnits = True, _
