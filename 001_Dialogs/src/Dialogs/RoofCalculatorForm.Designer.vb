@@ -254,8 +254,6 @@ Partial Class RoofCalculatorForm
         Me.ToolStrip1.SuspendLayout()
         Me.ToolStripLayout.SuspendLayout()
         Me.StatusStrip1.SuspendLayout()
-        Me.TopToolStripPanel.SuspendLayout()
-        Me.BottomToolStripPanel.SuspendLayout()
         Me.ContentPanel.SuspendLayout()
         Me.TabControl1.SuspendLayout()
         Me.TabDesign.SuspendLayout()
@@ -694,9 +692,7 @@ Partial Class RoofCalculatorForm
         '
         'ToolStrip1
         '
-        Me.ToolStrip1.Dock = System.Windows.Forms.DockStyle.None
         Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripPrint, Me.ToolStripPrintPreview, Me.ToolStripSeparator4, Me.ToolStripExportDXF, Me.ToolStripSeparator2, Me.ToolStripGable, Me.ToolStripShed, Me.ToolStripSaltbox, Me.ToolStripHip, Me.ToolStripValley, Me.ToolStripBlindValley, Me.ToolStripPolygon, Me.ToolStripGambrel, Me.ToolStripBay, Me.ToolStripSeparator5, Me.ToolStripPlumbCut, Me.ToolStripSquareCut, Me.ToolStripLevelCut})
-        Me.ToolStrip1.Location = New System.Drawing.Point(3, 0)
         Me.ToolStrip1.Name = "ToolStrip1"
         '
         'ToolStripPrint
@@ -806,9 +802,7 @@ Partial Class RoofCalculatorForm
         '
         'ToolStripLayout
         '
-        Me.ToolStripLayout.Dock = System.Windows.Forms.DockStyle.None
         Me.ToolStripLayout.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LabelSpacing, Me.ToolStripSeparatorLastCommonMajor, Me.LabelLastCommon, Me.ToolStripSeparatorLastCommonMinor, Me.LabelLastCommonMinor})
-        Me.ToolStripLayout.Location = New System.Drawing.Point(3, 25)
         Me.ToolStripLayout.Name = "ToolStripLayout"
         '
         'LabelSpacing
@@ -836,15 +830,14 @@ Partial Class RoofCalculatorForm
         '
         'StatusStrip1
         '
-        Me.StatusStrip1.Dock = System.Windows.Forms.DockStyle.None
         Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel1, Me.ToolStripStatusLabel2})
-        Me.StatusStrip1.Location = New System.Drawing.Point(0, 0)
         Me.StatusStrip1.Name = "StatusStrip1"
         '
         'ToolStripStatusLabel1
         '
         Me.ToolStripStatusLabel1.Name = "ToolStripStatusLabel1"
         Me.ToolStripStatusLabel1.Spring = True
+        Me.ToolStripStatusLabel1.Text = "Ready"
         Me.ToolStripStatusLabel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'ToolStripStatusLabel2
@@ -853,15 +846,12 @@ Partial Class RoofCalculatorForm
         '
         'TopToolStripPanel
         '
-        Me.TopToolStripPanel.Controls.Add(Me.ToolStrip1)
-        Me.TopToolStripPanel.Controls.Add(Me.ToolStripLayout)
         Me.TopToolStripPanel.Dock = System.Windows.Forms.DockStyle.Top
         Me.TopToolStripPanel.Name = "TopToolStripPanel"
         Me.TopToolStripPanel.Orientation = System.Windows.Forms.Orientation.Horizontal
         '
         'BottomToolStripPanel
         '
-        Me.BottomToolStripPanel.Controls.Add(Me.StatusStrip1)
         Me.BottomToolStripPanel.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.BottomToolStripPanel.Name = "BottomToolStripPanel"
         Me.BottomToolStripPanel.Orientation = System.Windows.Forms.Orientation.Horizontal
@@ -1015,7 +1005,7 @@ Partial Class RoofCalculatorForm
         Me.TabControl2.Dock = System.Windows.Forms.DockStyle.Left
         Me.TabControl2.Name = "TabControl2"
         Me.TabControl2.SelectedIndex = 0
-        Me.TabControl2.Size = New System.Drawing.Size(330, 600)
+        Me.TabControl2.Size = New System.Drawing.Size(290, 600)
         '
         'TabPageControls1
         '
@@ -1646,11 +1636,14 @@ Partial Class RoofCalculatorForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1180, 860)
+        Me.ClientSize = New System.Drawing.Size(984, 711)
         Me.Controls.Add(Me.ContentPanel)
         Me.Controls.Add(Me.LeftToolStripPanel)
         Me.Controls.Add(Me.RightToolStripPanel)
         Me.Controls.Add(Me.BottomToolStripPanel)
+        Me.Controls.Add(Me.StatusStrip1)
+        Me.Controls.Add(Me.ToolStripLayout)
+        Me.Controls.Add(Me.ToolStrip1)
         Me.Controls.Add(Me.TopToolStripPanel)
         Me.Controls.Add(Me.MenuStrip1)
         Me.MainMenuStrip = Me.MenuStrip1
@@ -1679,10 +1672,6 @@ Partial Class RoofCalculatorForm
         Me.TabDesign.ResumeLayout(False)
         Me.TabControl1.ResumeLayout(False)
         Me.ContentPanel.ResumeLayout(False)
-        Me.BottomToolStripPanel.ResumeLayout(False)
-        Me.BottomToolStripPanel.PerformLayout()
-        Me.TopToolStripPanel.ResumeLayout(False)
-        Me.TopToolStripPanel.PerformLayout()
         Me.StatusStrip1.ResumeLayout(False)
         Me.StatusStrip1.PerformLayout()
         Me.ToolStripLayout.ResumeLayout(False)
@@ -1695,6 +1684,8 @@ Partial Class RoofCalculatorForm
         Me.PerformLayout()
 
     End Sub
+
+
 
     Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
