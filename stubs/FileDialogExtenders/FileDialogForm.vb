@@ -22,18 +22,19 @@ Friend Class FileDialogForm
         Dim ms As FileDialog = addon.MSDialog
         Text = If(ms.Title <> "", ms.Title, "Save As")
         StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(Math.Max(600, addon.Width + 130), 400)
+        ClientSize = New Size(Math.Max(600, addon.Width + If(addon.FileDlgStartLocation = AddonWindowLocation.Right, 330, 130)), 400)
         MinimizeBox = False
         ShowInTaskbar = False
 
-        Dim top As New Panel() With {.Dock = DockStyle.Top, .Height = 30}
+        ' The panels start as wide as the form, so their anchored children keep their places.
+        Dim top As New Panel() With {.Dock = DockStyle.Top, .Size = New Size(ClientSize.Width, 30)}
         Dim up As New Button() With {.Text = "Up", .Width = 50, .Anchor = AnchorStyles.Right Or AnchorStyles.Top}
         top.Controls.Add(New Label() With {.Text = "Save in:", .Location = New Point(6, 7), .AutoSize = True})
         mFolderBox.Width = ClientSize.Width - 130
         up.Location = New Point(ClientSize.Width - 58, 3)
         top.Controls.AddRange(New Control() {mFolderBox, up})
 
-        Dim bottom As New Panel() With {.Dock = DockStyle.Bottom, .Height = 64}
+        Dim bottom As New Panel() With {.Dock = DockStyle.Bottom, .Size = New Size(ClientSize.Width, 64)}
         Dim ok As New Button() With {.Text = "Save", .Width = 80, .Location = New Point(ClientSize.Width - 88, 4), .Anchor = AnchorStyles.Right Or AnchorStyles.Top}
         Dim cancel As New Button() With {.Text = "Cancel", .Width = 80, .Location = New Point(ClientSize.Width - 88, 32), .Anchor = AnchorStyles.Right Or AnchorStyles.Top, .DialogResult = DialogResult.Cancel}
         mNameBox.Width = ClientSize.Width - 190
@@ -60,9 +61,11 @@ Friend Class FileDialogForm
         If mPatterns.Count = 0 Then mPatterns.Add(New String() {"*"})
         mTypeBox.SelectedIndex = If(mTypeBox.Items.Count = 0, -1, Math.Min(Math.Max(ms.FilterIndex, 1), mTypeBox.Items.Count) - 1)
 
-        mNameBox.Text = Path.GetFileName(If(ms.FileName, ""))
         Dim start = If(addon.FileDlgInitialDirectory <> "", addon.FileDlgInitialDirectory, ms.InitialDirectory)
-        If Path.GetDirectoryName(If(ms.FileName, "")) <> "" Then start = Path.GetDirectoryName(ms.FileName)
+        If ms.FileName <> "" Then
+            mNameBox.Text = Path.GetFileName(ms.FileName)
+            If Path.GetDirectoryName(ms.FileName) <> "" Then start = Path.GetDirectoryName(ms.FileName)
+        End If
         ShowFolder(If(Directory.Exists(start), start, Environment.CurrentDirectory))
 
         AddHandler up.Click, Sub() ShowFolder(If(Path.GetDirectoryName(mFolder), mFolder))
@@ -72,6 +75,7 @@ Friend Class FileDialogForm
         AddHandler mFiles.ItemActivate, AddressOf FilesActivated
         AddHandler mTypeBox.SelectedIndexChanged, AddressOf TypeChanged
         AddHandler ok.Click, AddressOf OkClick
+        AddHandler Shown, Sub() mNameBox.Focus()
     End Sub
 
     ''' <summary>
