@@ -1234,9 +1234,8 @@ Partial Class RoofCalculatorForm
         Me.PanelSlope.Controls.Add(Me.FtInComboSlope)
         Me.PanelSlope.Controls.Add(Me.ComboBoxSlope)
         Me.PanelSlope.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.PanelSlope.Margin = New System.Windows.Forms.Padding(0)
         Me.PanelSlope.Name = "PanelSlope"
-        Me.PanelSlope.Size = New System.Drawing.Size(180, 27)
+        Me.PanelSlope.Size = New System.Drawing.Size(180, 20)
         '
         'FtInComboSlope
         '
@@ -1269,9 +1268,8 @@ Partial Class RoofCalculatorForm
         Me.PanelAltSlope.Controls.Add(Me.FtInComboAltSlope)
         Me.PanelAltSlope.Controls.Add(Me.ComboBoxAltSlope)
         Me.PanelAltSlope.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.PanelAltSlope.Margin = New System.Windows.Forms.Padding(0)
         Me.PanelAltSlope.Name = "PanelAltSlope"
-        Me.PanelAltSlope.Size = New System.Drawing.Size(180, 27)
+        Me.PanelAltSlope.Size = New System.Drawing.Size(180, 20)
         '
         'FtInComboAltSlope
         '
@@ -1684,6 +1682,7 @@ Partial Class RoofCalculatorForm
         Me.PerformLayout()
 
     End Sub
+
 
 
 
