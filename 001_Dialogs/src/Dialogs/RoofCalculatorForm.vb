@@ -350,6 +350,1131 @@ Public Class RoofCalculatorForm
         AddHandler CheckBoxIncludeOverhang.CheckedChanged, AddressOf CheckBoxIncludeOverhang_CheckedChanged
     End Sub
 
+#Region "State"
+
+    ' The roof types in the order of ComboBoxRoofType and the toolbar buttons.
+    Private Shared ReadOnly RoofTypeNames As String() = {"Gable", "Shed", "Saltbox", "Hip", "Valley", "Blind Valley", "Polygon", "Gambrel", "Bay"}
+    Private Shared ReadOnly RoofTypes As Type() = {GetType(Roof_Library.GableRoof), GetType(Roof_Library.ShedRoof), GetType(Roof_Library.SaltboxRoof), _
+        GetType(Roof_Library.HipRoof), GetType(Roof_Library.ValleyRoof), GetType(Roof_Library.BlindValleyRoof), _
+        GetType(Roof_Library.PolygonRoof), GetType(Roof_Library.GambrelRoof), GetType(Roof_Library.BayRoof)}
+
+    ''' <summary>
+    ''' Set while FillInputs writes the boxes, so the events that raises do not recalculate.
+    ''' </summary>
+    Private mFilling As Boolean
+    ''' <summary>
+    ''' The last number the bay angle box held; typed text that is not a number goes back to it.
+    ''' </summary>
+    Private mBayAngle As Single = 45
+    ''' <summary>
+    ''' Print All and Preview All print every tab; mPrintPage is the tab the next page shows.
+    ''' </summary>
+    Private mPrintAll As Boolean
+    Private mPrintPage As Integer
+    Private mDemo As Boolean
+
+#End Region
+
+#Region "Start and close"
+
+    ''' <summary>
+    ''' Applies the settings, fills the lists, hosts the layout controls and starts with a gable
+    ''' roof of the default width and overhang.
+    ''' </summary>
+    Private Sub Form1_Load(ByVal sender As Object, ByVal e As EventArgs)
+        Dim index = ToolStripLayout.Items.IndexOf(LabelLastCommon) + 1
+        ToolStripLayout.Items.Insert(index, New ToolStripControlHost(FtInTextLastCommon))
+        ToolStripLayout.Items.Insert(ToolStripLayout.Items.IndexOf(LabelLastCommonMinor) + 1, New ToolStripControlHost(FtInTextLastCommonMinor))
+        For Each c As Control In {CheckBoxOCFromRidge, CheckBoxOCFromIntersect, CheckBoxIncludeOverhang}
+            ToolStripLayout.Items.Add(New ToolStripControlHost(c))
+        Next
+
+        ComboBoxRoofType.Items.AddRange(RoofTypeNames)
+        For sides = 3 To 12
+            ComboBoxNumberOfSides.Items.Add(sides)
+        Next
+        ComboBoxGamrelType.Items.AddRange([Enum].GetNames(GetType(Roof_Library.GambrelRoof.GambrelType)))
+        ComboBoxJointType.Items.AddRange([Enum].GetNames(GetType(Roof_Library.GambrelRoof.GambrelJointType)))
+        ComboBoxHipCorrection.Items.AddRange([Enum].GetNames(GetType(Roof_Library.HipRoof.HipCorrection)))
+        ComboBoxFasciaType.Items.AddRange([Enum].GetNames(GetType(Roof_Library.FasciaCut)))
+        ComboBoxBayAngle.Items.AddRange(New Object() {"22.5", "30", "45", "60", "90"})
+        ComboBoxOverhangsEqual.Items.AddRange(New Object() {"Yes", "No"})
+        For degrees = 5 To 60 Step 5
+            ComboBoxSlope.Items.Add(degrees.ToString())
+            ComboBoxAltSlope.Items.Add(degrees.ToString())
+        Next
+        For Each combo In {FtInComboSlope, FtInComboAltSlope}
+            For rise = 1 To 24
+                combo.Items.Add(New SYVEZA.FtInListItem(rise & "/12", rise, 12))
+            Next
+        Next
+        HelpProvider1.HelpNamespace = IO.Path.Combine(Application.StartupPath, "RoofCalculatorHelp.html")
+
+        CheckColor(MenuSettingsLineColor, Settings.LineColor)
+        CheckColor(MenuSettingsBackgroundColor, Settings.BackColor)
+        CheckColor(MenuSettingsDimensionColor, Settings.DimensionLineColor)
+        CheckColor(MenuSettingsTextColor, Settings.TextColor)
+        MenuFilePrintAllBlack.Checked = Settings.PrintAllAsBlack
+        SetSlopeMode(CType([Enum].Parse(GetType(Roof_Library.Slope.SlopeMode), Settings.SlopeUnits), Roof_Library.Slope.SlopeMode))
+
+        Dim metric = Settings.Units = GraphicsUnit.Millimeter
+        Dim roof As New Roof_Library.GableRoof()
+        roof.ConvertUnits(If(metric, Roof_Library.RoofBase.Unit.Metric, Roof_Library.RoofBase.Unit.Imperial))
+        roof.Width = If(metric, Settings.DefaultBuildingWidthMetric, Settings.DefaultBuildingWidthImperial)
+        roof.Overhang = If(metric, Settings.DefaultOverhangMetric, Settings.DeafultOverhangImperial)
+        SetLengthUnits(roof.Units)
+        FillInputs(roof)
+        CalculateRoof()
+
+        CheckLicense()
+    End Sub
+
+    ''' <summary>
+    ''' Draws the first roof once the window has its size, and offers a demo copy the activation
+    ''' wizard.
+    ''' </summary>
+    Private Sub Form1_Shown(ByVal sender As Object, ByVal e As EventArgs)
+        DrawVisibleTab()
+#If LICENSING = "ON" Then
+        If mDemo Then
+            Using wizard As New ActivationForm()
+                wizard.ShowDialog(Me)
+            End Using
+            CheckLicense()
+        End If
+#End If
+    End Sub
+
+    ''' <summary>
+    ''' Nothing to do: the window captures the mouse for no job of its own.
+    ''' </summary>
+    Private Sub Form1_MouseCaptureChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+        mIsClosing = True
+        TimerDemo.Stop()
+        TimerLicenseCheck.Stop()
+        TimerExpiration.Stop()
+    End Sub
+
+    Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+        FtInDrawGraphix.Dispose()
+    End Sub
+
+    Private Sub Form1_Disposed(ByVal sender As Object, ByVal e As EventArgs)
+        pd.Dispose()
+        pageSetup.Dispose()
+        printerSetup.Dispose()
+        printPreview.Dispose()
+    End Sub
+
+    Private Sub Frm1_MenuFileExit(ByVal sender As Object, ByVal e As EventArgs)
+        Close()
+    End Sub
+
+#End Region
+
+#Region "Roof type"
+
+    ''' <summary>
+    ''' Every roof-type button: the button's place in the toolbar order gives the roof type.
+    ''' </summary>
+    Private Sub Frm1_ToolStripGable_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim buttons = {ToolStripGable, ToolStripShed, ToolStripSaltbox, ToolStripHip, ToolStripValley, _
+                       ToolStripBlindValley, ToolStripPolygon, ToolStripGambrel, ToolStripBay}
+        SwitchRoof(Array.IndexOf(buttons, sender))
+    End Sub
+
+    Private Sub ComboBoxRoofType_SelectionChangeCommitted(ByVal sender As Object, ByVal e As EventArgs)
+        SwitchRoof(ComboBoxRoofType.SelectedIndex)
+    End Sub
+
+    ''' <summary>
+    ''' The wheel does not change the roof type.
+    ''' </summary>
+    Private Sub ComboBoxRoofType_MouseWheel(ByVal sender As Object, ByVal e As MouseEventArgs)
+        Dim handled = TryCast(e, HandledMouseEventArgs)
+        If handled IsNot Nothing Then handled.Handled = True
+    End Sub
+
+    ''' <summary>
+    ''' Starts a roof of the given type with that type's defaults and the inputs all roofs share,
+    ''' shows its inputs, calculates and draws it.
+    ''' </summary>
+    Private Sub SwitchRoof(ByVal index As Integer)
+        If index < 0 Then Exit Sub
+        Dim roof = CType(Activator.CreateInstance(RoofTypes(index)), Roof_Library.RoofBase)
+        Try
+            ReadBaseInputs(roof)
+        Catch ex As ArgumentException
+            ToolStripStatusLabel1.Text = ex.Message
+        End Try
+        FillInputs(roof)
+        CalculateRoof()
+    End Sub
+
+#End Region
+
+#Region "Inputs"
+
+    Private Sub FtInText_Leave(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    Private Sub FtInTextWidth_Leave(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    Private Sub FtInCombo_Leave(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    Private Sub FtInCombo_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    ''' <summary>
+    ''' A rise typed without a run is taken over the usual run of 12.
+    ''' </summary>
+    Private Sub FtInComboSlope_LeftLeave(ByVal sender As Object, ByVal e As EventArgs)
+        Dim combo = DirectCast(sender, SYVEZA.FtInComboBox)
+        If combo.RightValue <= 0 Then combo.RightValue = 12
+        CalculateRoof()
+    End Sub
+
+    Private Sub FtInTextOverhang_MouseWheel(ByVal sender As Object, ByVal e As MouseEventArgs)
+        StepBox(sender, e, 1, 25)
+    End Sub
+
+    Private Sub FtInTextHeight_MouseWheel(ByVal sender As Object, ByVal e As MouseEventArgs)
+        StepBox(sender, e, 1, 25)
+    End Sub
+
+    Private Sub FtInTextWidth_MouseWheel(ByVal sender As Object, ByVal e As MouseEventArgs)
+        StepBox(sender, e, 12, 300)
+    End Sub
+
+    Private Sub FtInTextLastCommon_MouseWheel(ByVal sender As Object, ByVal e As MouseEventArgs)
+        StepBox(sender, e, 1, 25)
+    End Sub
+
+    Private Sub FtInTextLastCommonMinor_MouseWheel(ByVal sender As Object, ByVal e As MouseEventArgs)
+        StepBox(sender, e, 1, 25)
+    End Sub
+
+    ''' <summary>
+    ''' Steps a length box by one notch of the wheel (inches or millimetres by the units) and
+    ''' recalculates.
+    ''' </summary>
+    Private Sub StepBox(ByVal sender As Object, ByVal e As MouseEventArgs, ByVal inches As Single, ByVal millimeters As Single)
+        Dim box = DirectCast(sender, SYVEZA.FtInTextBox)
+        box.Value = Math.Max(0, box.Value + Math.Sign(e.Delta) * If(MenuUnitsMetric.Checked, millimeters, inches))
+        CalculateRoof()
+    End Sub
+
+    Private Sub FtInTextLastCommon_Leave(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    Private Sub FtInTextLastCommonMinor_Leave(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    ''' <summary>
+    ''' Heel and seat: one is given, the other follows from it.
+    ''' </summary>
+    Private Sub CheckBoxHeel_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CheckBoxSeat.Checked = Not CheckBoxHeel.Checked
+        CalculateRoof()
+    End Sub
+
+    Private Sub CheckBoxSeat_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CheckBoxHeel.Checked = Not CheckBoxSeat.Checked
+        CalculateRoof()
+    End Sub
+
+    Private Sub CheckBoxRearHeel_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CheckBoxRearSeat.Checked = Not CheckBoxRearHeel.Checked
+        CalculateRoof()
+    End Sub
+
+    Private Sub CheckBoxRearSeat_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CheckBoxRearHeel.Checked = Not CheckBoxRearSeat.Checked
+        CalculateRoof()
+    End Sub
+
+    Private Sub CheckBoxKneewall_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        FtInTextKneewall.Enabled = CheckBoxKneewall.Checked
+        CalculateRoof()
+    End Sub
+
+    Private Sub CheckBoxRearKneewall_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        FtInTextRearKneewall.Enabled = CheckBoxRearKneewall.Checked
+        CalculateRoof()
+    End Sub
+
+    Private Sub ComboBoxOverhangsEqual_SelectionChangeCommitted(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    Private Sub ComboBoxJointType_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    Private Sub ComboBoxHipCorrection_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    Private Sub ComboBoxFasciaType_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    Private Sub ComboBoxGamrelType_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    Private Sub ComboBoxNumberOfSides_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    Private Sub Frm1_ComboBoxSpacing1SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    Private Sub CheckBoxOCFromRidge_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    Private Sub CheckBoxOCFromIntersect_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    Private Sub CheckBoxIncludeOverhang_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    Private Sub ComboBoxSlope_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    Private Sub ComboBoxSlope_Leave(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    ''' <summary>
+    ''' Both degree combos are drawn by the owner: each item's text on the item's background.
+    ''' </summary>
+    Private Sub ComboBoxSlope_DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs)
+        e.DrawBackground()
+        If e.Index >= 0 Then
+            TextRenderer.DrawText(e.Graphics, DirectCast(sender, ComboBox).Items(e.Index).ToString() & "°", e.Font, e.Bounds, e.ForeColor, TextFormatFlags.VerticalCenter)
+        End If
+        e.DrawFocusRectangle()
+    End Sub
+
+    ''' <summary>
+    ''' Nothing to do: the window never gives the combo a region of its own.
+    ''' </summary>
+    Private Sub ComboBoxSlope_RegionChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Sub ComboBoxBayAngle_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    ''' <summary>
+    ''' A picked angle is the new angle even before the box's text follows it.
+    ''' </summary>
+    Private Sub ComboBoxBayAngle_SelectionChangeCommitted(ByVal sender As Object, ByVal e As EventArgs)
+        mBayAngle = CSng(Val(ComboBoxBayAngle.SelectedItem))
+    End Sub
+
+    ''' <summary>
+    ''' Typed text that is not a number is refused: the box goes back to the last angle.
+    ''' </summary>
+    Private Sub ComboBoxBayAngle_TextUpdate(ByVal sender As Object, ByVal e As EventArgs)
+        Dim angle As Single
+        If ComboBoxBayAngle.Text <> "" AndAlso Not Single.TryParse(ComboBoxBayAngle.Text, angle) Then
+            ComboBoxBayAngle.Text = mBayAngle.ToString()
+            ComboBoxBayAngle.SelectionStart = ComboBoxBayAngle.Text.Length
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the last number the box held.
+    ''' </summary>
+    Private Sub ComboBoxBayAngle_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Dim angle As Single
+        If Single.TryParse(ComboBoxBayAngle.Text, angle) Then mBayAngle = angle
+    End Sub
+
+    Private Sub ComboBoxBayAngle_Leave(ByVal sender As Object, ByVal e As EventArgs)
+        ComboBoxBayAngle.Text = mBayAngle.ToString()
+        CalculateRoof()
+    End Sub
+
+#End Region
+
+#Region "Roof and inputs"
+
+    ''' <summary>
+    ''' Reads the inputs into a new roof of the chosen type and calculates it. It becomes the
+    ''' current roof, its results go back into the boxes and the visible tab is redrawn. An input
+    ''' error goes to the status bar and the last good roof stays.
+    ''' </summary>
+    Private Sub CalculateRoof()
+        If mFilling OrElse ComboBoxRoofType.SelectedIndex < 0 Then Exit Sub
+        Dim roof = CType(Activator.CreateInstance(RoofTypes(ComboBoxRoofType.SelectedIndex)), Roof_Library.RoofBase)
+        Try
+            ReadBaseInputs(roof)
+            ReadRoofInputs(roof)
+            roof.Calculate()
+        Catch ex As ArgumentException
+            ToolStripStatusLabel1.Text = ex.Message
+            Exit Sub
+        End Try
+        mRoof = roof
+        ToolStripStatusLabel1.Text = mRoof.Members.Count & " members"
+        FillInputs(mRoof)
+        ShowTabs()
+        DrawVisibleTab()
+    End Sub
+
+    ''' <summary>
+    ''' Reads the inputs every roof has.
+    ''' </summary>
+    Private Sub ReadBaseInputs(ByVal roof As Roof_Library.RoofBase)
+        With roof
+            .Units = If(MenuUnitsMetric.Checked, Roof_Library.RoofBase.Unit.Metric, Roof_Library.RoofBase.Unit.Imperial)
+            .Width = FtInTextWidth.Value
+            .Slope = ReadSlope(FtInComboSlope, ComboBoxSlope)
+            .Overhang = FtInTextOverhang.Value
+            .HeelLocked = CheckBoxHeel.Checked
+            .Heel = FtInTextHeel.Value
+            .SeatLocked = CheckBoxSeat.Checked
+            .Seat = FtInTextSeat.Value
+            .KneeWall = CheckBoxKneewall.Checked
+            .KneewallSetback = FtInTextKneewall.Value
+            .FasciaType = CType(Math.Max(0, ComboBoxFasciaType.SelectedIndex), Roof_Library.FasciaCut)
+            .FasciaBoard = ReadLumber(FtInComboFascia)
+            .RidgeBoard = ReadLumber(FtInComboRidge)
+            .CommonRafter.Lumber = ReadLumber(FtInComboCommon)
+            If ComboBoxSpacing1.SelectedItem IsNot Nothing Then .Spacing = CSng(DirectCast(ComboBoxSpacing1.SelectedItem, ListItem).Value)
+            .LastCommon = If(FtInTextLastCommon.Enabled, FtInTextLastCommon.Value, New Single?)
+            .LastCommonMinor = If(FtInTextLastCommonMinor.Enabled, FtInTextLastCommonMinor.Value, New Single?)
+            .OCFromRidge = CheckBoxOCFromRidge.Checked
+            .OCFromIntersect = CheckBoxOCFromIntersect.Checked
+            .IncludeOverhang = CheckBoxIncludeOverhang.Checked
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Reads the inputs of the roof's own type, the alternate boxes by what they mean for it.
+    ''' </summary>
+    Private Sub ReadRoofInputs(ByVal roof As Roof_Library.RoofBase)
+        If TypeOf roof Is Roof_Library.ShedRoof Then
+            DirectCast(roof, Roof_Library.ShedRoof).Ledger = ReadLumber(FtInComboLedger)
+        ElseIf TypeOf roof Is Roof_Library.SaltboxRoof Then
+            With DirectCast(roof, Roof_Library.SaltboxRoof)
+                .AltWidthLocked = CheckBoxAltWidth.Checked
+                .RearSpan = FtInTextAltWidth.Value
+                .RearSlope = ReadSlope(FtInComboAltSlope, ComboBoxAltSlope)
+                .MakeOverhangsEqual = ComboBoxOverhangsEqual.SelectedIndex = 0
+                .RearOverhang = FtInTextAltOverhang.Value
+                .RearHeelLocked = CheckBoxRearHeel.Checked
+                .RearHeel = FtInTextRearHeel.Value
+                .RearSeatLocked = CheckBoxRearSeat.Checked
+                .RearSeat = FtInTextRearSeat.Value
+                .RearKneeWall = CheckBoxRearKneewall.Checked
+                .RearKneewallSetback = FtInTextRearKneewall.Value
+                .RearFasciaBoard = ReadLumber(FtInComboAltFascia)
+                .RearRafter.Lumber = ReadLumber(FtInComboCommon)
+            End With
+        ElseIf TypeOf roof Is Roof_Library.GambrelRoof Then
+            With DirectCast(roof, Roof_Library.GambrelRoof)
+                .Style = CType(Math.Max(0, ComboBoxGamrelType.SelectedIndex), Roof_Library.GambrelRoof.GambrelType)
+                .JointType = CType(Math.Max(0, ComboBoxJointType.SelectedIndex), Roof_Library.GambrelRoof.GambrelJointType)
+                .UpperSlopeLocked = CheckBoxSlope.Checked
+                .LowerSlope = ReadSlope(FtInComboAltSlope, ComboBoxAltSlope)
+                .LowerSlopeLocked = CheckBoxAltSlope.Checked
+                .UpperHeight = FtInTextUpperHeight.Value
+                .LowerHeight = FtInTextLowerHeight.Value
+                .LowerHeightLocked = CheckBoxLowerHeight.Checked
+                .Purlin = ReadLumber(FtInComboLedger)
+                .LowerRafter.Lumber = ReadLumber(FtInComboCommon)
+                .UpperRafter.Lumber = ReadLumber(FtInComboCommon)
+            End With
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Fills the inputs from a roof and shows the rows and layout controls its type uses.
+    ''' </summary>
+    Private Sub FillInputs(ByVal roof As Roof_Library.RoofBase)
+        mFilling = True
+        Try
+            ComboBoxRoofType.SelectedIndex = Array.IndexOf(RoofTypes, roof.GetType())
+            ShowInputRows()
+            With roof
+                FtInTextWidth.Value = .Width
+                FillSlope(.Slope, FtInComboSlope, ComboBoxSlope)
+                FtInTextOverhang.Value = .Overhang
+                CheckBoxHeel.Checked = .HeelLocked
+                FtInTextHeel.Value = .Heel
+                CheckBoxSeat.Checked = Not .HeelLocked
+                FtInTextSeat.Value = .Seat
+                FtInTextHeel.Enabled = .HeelLocked
+                FtInTextSeat.Enabled = Not .HeelLocked
+                CheckBoxKneewall.Checked = .KneeWall
+                FtInTextKneewall.Value = .KneewallSetback
+                FtInTextKneewall.Enabled = .KneeWall
+                ComboBoxFasciaType.SelectedIndex = .FasciaType
+                FillLumber(.FasciaBoard, FtInComboFascia)
+                FillLumber(.RidgeBoard, FtInComboRidge)
+                FillLumber(.CommonRafter.Lumber, FtInComboCommon)
+                ComboBoxSpacing1.SelectedItem = ComboBoxSpacing1.Items.OfType(Of ListItem).OrderBy(Function(i) Math.Abs(CSng(i.Value) - .Spacing)).FirstOrDefault()
+                FtInTextLastCommon.Value = .LastCommon.GetValueOrDefault()
+                FtInTextLastCommonMinor.Value = .LastCommonMinor.GetValueOrDefault()
+                CheckBoxOCFromRidge.Checked = .OCFromRidge
+                CheckBoxOCFromIntersect.Checked = .OCFromIntersect
+                CheckBoxIncludeOverhang.Checked = .IncludeOverhang
+            End With
+            FillRoofInputs(roof)
+        Finally
+            mFilling = False
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Fills the inputs of the roof's own type.
+    ''' </summary>
+    Private Sub FillRoofInputs(ByVal roof As Roof_Library.RoofBase)
+        If TypeOf roof Is Roof_Library.ShedRoof Then
+            FillLumber(DirectCast(roof, Roof_Library.ShedRoof).Ledger, FtInComboLedger)
+        ElseIf TypeOf roof Is Roof_Library.SaltboxRoof Then
+            With DirectCast(roof, Roof_Library.SaltboxRoof)
+                CheckBoxAltWidth.Checked = .AltWidthLocked
+                CheckBoxAltSlope.Checked = Not .AltWidthLocked
+                FtInTextAltWidth.Value = .RearSpan
+                FillSlope(.RearSlope, FtInComboAltSlope, ComboBoxAltSlope)
+                FillOverhangs(.MakeOverhangsEqual, .RearOverhang)
+                CheckBoxRearHeel.Checked = .RearHeelLocked
+                FtInTextRearHeel.Value = .RearHeel
+                FtInTextRearHeel.Enabled = .RearHeelLocked
+                CheckBoxRearSeat.Checked = Not .RearHeelLocked
+                FtInTextRearSeat.Value = .RearSeat
+                FtInTextRearSeat.Enabled = Not .RearHeelLocked
+                CheckBoxRearKneewall.Checked = .RearKneeWall
+                FtInTextRearKneewall.Value = .RearKneewallSetback
+                FtInTextRearKneewall.Enabled = .RearKneeWall
+                FillLumber(.RearFasciaBoard, FtInComboAltFascia)
+            End With
+        ElseIf TypeOf roof Is Roof_Library.GambrelRoof Then
+            With DirectCast(roof, Roof_Library.GambrelRoof)
+                ComboBoxGamrelType.SelectedIndex = .Style
+                ComboBoxJointType.SelectedIndex = .JointType
+                CheckBoxSlope.Checked = .UpperSlopeLocked
+                FillSlope(.LowerSlope, FtInComboAltSlope, ComboBoxAltSlope)
+                CheckBoxAltSlope.Checked = .LowerSlopeLocked
+                FtInTextUpperHeight.Value = .UpperHeight
+                FtInTextLowerHeight.Value = .LowerHeight
+                CheckBoxLowerHeight.Checked = .LowerHeightLocked
+                CheckBoxUpperHeight.Checked = Not .LowerHeightLocked
+                FillLumber(.Purlin, FtInComboLedger)
+                FillLumber(.LowerRafter.Lumber, FtInComboCommon)
+            End With
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Equal overhangs copies the overhang to the alternate overhang and locks that box.
+    ''' </summary>
+    Private Sub FillOverhangs(ByVal equal As Boolean, ByVal altOverhang As Single)
+        ComboBoxOverhangsEqual.SelectedIndex = If(equal, 0, 1)
+        FtInTextAltOverhang.Value = If(equal, FtInTextOverhang.Value, altOverhang)
+        FtInTextAltOverhang.Enabled = Not equal
+    End Sub
+
+    ''' <summary>
+    ''' Shows the input rows the chosen roof type uses, with what its alternate boxes mean, and the
+    ''' jack layout controls of a roof with jacks.
+    ''' </summary>
+    Private Sub ShowInputRows()
+        Dim rows As Control() = {LabelNumberOfSides, LabelGambrelType, LabelJointType, LabelBayAngle, LabelAltWidth, LabelAltSlope, _
+            LabelUpperHeight, LabelLowerHeight, LabelOverhangsEqual, LabelAltOverhang, LabelRearHeel, LabelRearSeat, LabelRearKneewall, _
+            LabelHipCorrection, LabelSpacing1, LabelHipVal, LabelRidge, LabelLedger, LabelAltFascia}
+        Dim used As Control() = {}
+        LabelWidth.Text = "Building Width"
+        LabelLedger.Text = "Ledger"
+        Select Case ComboBoxRoofType.SelectedIndex
+            Case 0 ' Gable
+                used = {LabelRidge}
+            Case 1 ' Shed
+                used = {LabelLedger}
+            Case 2 ' Saltbox
+                used = {LabelAltWidth, LabelAltSlope, LabelOverhangsEqual, LabelAltOverhang, LabelRearHeel, LabelRearSeat, LabelRearKneewall, LabelRidge, LabelAltFascia}
+                SetAltLabels("Rear Span", "Rear Slope", "Rear Overhang", "", "Rear Fascia")
+            Case 3 ' Hip
+                used = {LabelAltSlope, LabelOverhangsEqual, LabelAltOverhang, LabelHipCorrection, LabelSpacing1, LabelHipVal, LabelRidge}
+                SetAltLabels("", "Hip End Slope", "Hip End Overhang", "Hip", "")
+            Case 4 ' Valley
+                used = {LabelAltWidth, LabelAltSlope, LabelOverhangsEqual, LabelAltOverhang, LabelSpacing1, LabelHipVal, LabelRidge}
+                SetAltLabels("Minor Span", "Minor Slope", "Minor Overhang", "Valley", "")
+            Case 5 ' Blind Valley
+                used = {LabelAltSlope, LabelSpacing1, LabelHipVal, LabelRidge}
+                SetAltLabels("", "Main Roof Slope", "", "Plate", "")
+                LabelWidth.Text = "Minor Span"
+            Case 6 ' Polygon
+                used = {LabelNumberOfSides, LabelHipCorrection, LabelSpacing1, LabelHipVal}
+                SetAltLabels("", "", "", "Hip", "")
+                LabelWidth.Text = "Inner Diameter"
+            Case 7 ' Gambrel
+                used = {LabelGambrelType, LabelJointType, LabelAltSlope, LabelUpperHeight, LabelLowerHeight, LabelRidge, LabelLedger}
+                SetAltLabels("", "Lower Slope", "", "", "")
+                LabelLedger.Text = "Purlin"
+            Case 8 ' Bay
+                used = {LabelBayAngle, LabelAltWidth, LabelHipCorrection, LabelSpacing1, LabelHipVal, LabelLedger}
+                SetAltLabels("Projection", "", "", "Hip", "")
+                LabelWidth.Text = "Front Wall"
+        End Select
+        For Each label In rows
+            ShowRow(label, used.Contains(label))
+        Next
+        CheckBoxAltWidth.Visible = ComboBoxRoofType.SelectedIndex = 2
+        CheckBoxSlope.Visible = ComboBoxRoofType.SelectedIndex = 7
+        CheckBoxAltSlope.Visible = used.Contains(LabelAltSlope) AndAlso ComboBoxRoofType.SelectedIndex <> 5
+
+        ' The jack layout: from the ridge for hip, polygon and bay, from the intersect for the valleys.
+        Dim fromRidge = {3, 6, 8}.Contains(ComboBoxRoofType.SelectedIndex)
+        Dim fromIntersect = {4, 5}.Contains(ComboBoxRoofType.SelectedIndex)
+        ToolStripLayout.Visible = fromRidge OrElse fromIntersect
+        For Each host In ToolStripLayout.Items.OfType(Of ToolStripControlHost)()
+            If host.Control Is CheckBoxOCFromRidge Then host.Visible = fromRidge
+            If host.Control Is CheckBoxOCFromIntersect Then host.Visible = fromIntersect
+            If host.Control Is FtInTextLastCommonMinor Then host.Visible = {3, 4}.Contains(ComboBoxRoofType.SelectedIndex)
+        Next
+        LabelLastCommonMinor.Visible = {3, 4}.Contains(ComboBoxRoofType.SelectedIndex)
+        ToolStripSeparatorLastCommonMinor.Visible = LabelLastCommonMinor.Visible
+    End Sub
+
+    Private Sub SetAltLabels(ByVal altWidth As String, ByVal altSlope As String, ByVal altOverhang As String, ByVal hipVal As String, ByVal altFascia As String)
+        LabelAltWidth.Text = altWidth
+        LabelAltSlope.Text = altSlope
+        LabelAltOverhang.Text = altOverhang
+        LabelHipVal.Text = hipVal
+        LabelAltFascia.Text = altFascia
+    End Sub
+
+    ''' <summary>
+    ''' A slope from the rise and run boxes, or from the degrees box when slopes are in degrees.
+    ''' </summary>
+    Private Function ReadSlope(ByVal riseRun As SYVEZA.FtInComboBox, ByVal degrees As ComboBox) As Roof_Library.Slope
+        If Not MenuUnitsDegrees.Checked Then Return New Roof_Library.Slope(riseRun.LeftValue, riseRun.RightValue)
+        Dim angle As Single
+        If Not Single.TryParse(degrees.Text.TrimEnd("°"c), angle) Then Throw New ArgumentException("The slope """ & degrees.Text & """ is not a number of degrees.")
+        Return New Roof_Library.Slope() With {.Mode = Roof_Library.Slope.SlopeMode.Degrees, .Degrees = angle}
+    End Function
+
+    Private Sub FillSlope(ByVal slope As Roof_Library.Slope, ByVal riseRun As SYVEZA.FtInComboBox, ByVal degrees As ComboBox)
+        riseRun.LeftValue = slope.Rise
+        riseRun.RightValue = slope.Run
+        degrees.Text = slope.Degrees.ToString("0.##")
+    End Sub
+
+    ''' <summary>
+    ''' A board from the thickness and depth boxes, named by the list item they match.
+    ''' </summary>
+    Private Function ReadLumber(ByVal combo As SYVEZA.FtInComboBox) As Roof_Library.Lumber
+        Dim item = combo.Items.OfType(Of SYVEZA.FtInListItem).FirstOrDefault(Function(i) i.LeftValue = combo.LeftValue AndAlso i.RightValue = combo.RightValue)
+        Return New Roof_Library.Lumber(If(item Is Nothing, combo.LeftValue.ToString("0.##") & "x" & combo.RightValue.ToString("0.##"), item.Text), combo.LeftValue, combo.RightValue)
+    End Function
+
+    Private Sub FillLumber(ByVal board As Roof_Library.Lumber, ByVal combo As SYVEZA.FtInComboBox)
+        If board Is Nothing Then Exit Sub
+        combo.LeftValue = board.Thickness
+        combo.RightValue = board.Depth
+    End Sub
+
+    ''' <summary>
+    ''' Shows or hides a row of the input table: the label and every control in its row.
+    ''' </summary>
+    Private Sub ShowRow(ByVal label As Control, ByVal visible As Boolean)
+        Dim table = DirectCast(label.Parent, TableLayoutPanel)
+        For Each c As Control In table.Controls
+            If table.GetRow(c) = table.GetRow(label) Then c.Visible = visible
+        Next
+    End Sub
+
+#End Region
+
+#Region "Tabs and drawing"
+
+    Private Sub TabControl1_Resize1(ByVal sender As Object, ByVal e As EventArgs)
+        DrawVisibleTab()
+    End Sub
+
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        DrawVisibleTab()
+    End Sub
+
+    ''' <summary>
+    ''' Every picture box: only the one on the visible tab is drawn.
+    ''' </summary>
+    Private Sub PictureBox1_ClientSizeChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If sender Is VisiblePictureBox() Then DrawVisibleTab()
+    End Sub
+
+    ''' <summary>
+    ''' The design tab and one tab per member, named by the member.
+    ''' </summary>
+    Private Sub ShowTabs()
+        Dim pages = DrawingTabs()
+        For i = 1 To pages.Length - 1
+            If i <= mRoof.Members.Count Then pages(i).Text = mRoof.Members(i - 1).Name
+        Next
+        TabControl1.ShowTabs(mRoof.Members.Count + 1)
+    End Sub
+
+    Private Function DrawingTabs() As TabPage()
+        Return {TabDesign, TabPage1, TabPage2, TabPage3, TabPage4, TabPage5, TabPage6, TabPage7, TabPage8}
+    End Function
+
+    Private Function VisiblePictureBox() As PictureBox
+        If TabControl1.SelectedTab Is Nothing Then Return Nothing
+        Return TabControl1.SelectedTab.Controls.OfType(Of PictureBox)().FirstOrDefault()
+    End Function
+
+    ''' <summary>
+    ''' Draws the roof's design (tab 0) or member tab - 1 through g, set up with the settings'
+    ''' colours (all black when printing with Print All Black) and the roof's units.
+    ''' </summary>
+    Private Sub DrawTab(ByVal g As SYVEZA.IFtInDraw, ByVal tab As Integer, ByVal printing As Boolean)
+        Dim black = printing AndAlso Settings.PrintAllAsBlack
+        Dim metric = mRoof.Units = Roof_Library.RoofBase.Unit.Metric
+        g.Units = If(metric, GraphicsUnit.Millimeter, GraphicsUnit.Inch)
+        g.BaseUnits = If(metric, SYVEZA.FtInConverter.BaseUnit.MillimeterBase, SYVEZA.FtInConverter.BaseUnit.InchBase)
+        g.DisplayUnits = If(metric, SYVEZA.FtInConverter.FtInUnits.Millimeters, SYVEZA.FtInConverter.FtInUnits.FractionalFeetInches)
+        g.BackColor = If(printing, Color.White, Settings.BackColor)
+        g.LineColor = If(black, Color.Black, Settings.LineColor)
+        g.TextSettings.Color = If(black, Color.Black, Settings.TextColor)
+        g.DimSettings.LineColor = If(black, Color.Black, Settings.DimensionLineColor)
+        g.DimSettings.TextColor = If(black, Color.Black, Settings.DimensionTextColor)
+        g.DimSettings.Prefix = ""
+        g.DimSettings.Suffix = ""
+        g.ProjectTitle = MenuProjectTitleTextBox1.Text
+        g.NewDrawing()
+        If tab = 0 Then mRoof.DrawDesign(g) Else mRoof.Members(tab - 1).Draw(g)
+    End Sub
+
+    ''' <summary>
+    ''' Draws the visible tab into its picture box. Drawing errors go to the status bar (under Mono
+    ''' the recorded drawing cannot be played, see DESIGN.md section 2).
+    ''' </summary>
+    Private Sub DrawVisibleTab()
+        Dim box = VisiblePictureBox()
+        If mRoof Is Nothing OrElse box Is Nothing OrElse box.ClientSize.Width < 1 OrElse box.ClientSize.Height < 1 Then Exit Sub
+        Dim image As New Bitmap(box.ClientSize.Width, box.ClientSize.Height)
+        Try
+            FtInDrawGraphix.Destination = SYVEZA.FtInDraw.DestinationType.Screen
+            FtInDrawGraphix.Margin = Settings.DrawingMargin
+            FtInDrawGraphix.Canvas = Graphics.FromImage(image)
+            DrawTab(FtInDrawGraphix, Array.IndexOf(DrawingTabs(), TabControl1.SelectedTab), False)
+            FtInDrawGraphix.PlayDrawing()
+        Catch ex As NotImplementedException
+            ToolStripStatusLabel1.Text = ex.Message
+        End Try
+        If box.Image IsNot Nothing Then box.Image.Dispose()
+        box.Image = image
+    End Sub
+
+#End Region
+
+#Region "Units and colours"
+
+    Private Sub MenuUnitsImperial_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ChangeUnits(Roof_Library.RoofBase.Unit.Imperial)
+    End Sub
+
+    Private Sub MenuUnitsMetric_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ChangeUnits(Roof_Library.RoofBase.Unit.Metric)
+    End Sub
+
+    ''' <summary>
+    ''' Converts the roof's lengths, switches every length box and the unit lists, and stores the
+    ''' units.
+    ''' </summary>
+    Private Sub ChangeUnits(ByVal units As Roof_Library.RoofBase.Unit)
+        mRoof.ConvertUnits(units)
+        SetLengthUnits(units)
+        FillInputs(mRoof)
+        CalculateRoof()
+        Settings.Units = If(units = Roof_Library.RoofBase.Unit.Metric, GraphicsUnit.Millimeter, GraphicsUnit.Inch)
+    End Sub
+
+    ''' <summary>
+    ''' Sets every length box, the lumber lists and the spacing list to inches or millimetres.
+    ''' </summary>
+    Private Sub SetLengthUnits(ByVal units As Roof_Library.RoofBase.Unit)
+        Dim metric = units = Roof_Library.RoofBase.Unit.Metric
+        MenuUnitsImperial.Checked = Not metric
+        MenuUnitsMetric.Checked = metric
+        For Each box In {FtInTextWidth, FtInTextAltWidth, FtInTextOverhang, FtInTextAltOverhang, FtInTextHeel, FtInTextSeat, _
+                         FtInTextKneewall, FtInTextRearHeel, FtInTextRearSeat, FtInTextRearKneewall, FtInTextUpperHeight, _
+                         FtInTextLowerHeight, FtInTextLastCommon, FtInTextLastCommonMinor}
+            box.BaseUnits = If(metric, SYVEZA.FtInConverter.BaseUnit.MillimeterBase, SYVEZA.FtInConverter.BaseUnit.InchBase)
+            box.DisplayUnits = If(metric, SYVEZA.FtInConverter.FtInUnits.Millimeters, SYVEZA.FtInConverter.FtInUnits.FractionalFeetInches)
+        Next
+        Dim names = If(metric, {"19x89", "19x140", "19x184", "19x235", "19x286", "38x89", "38x140", "38x184", "38x235", "38x286"}, _
+                               {"1x4", "1x6", "1x8", "1x10", "1x12", "2x4", "2x6", "2x8", "2x10", "2x12"})
+        Dim depths = If(metric, {89, 140, 184, 235, 286}, {3.5F, 5.5F, 7.25F, 9.25F, 11.25F})
+        For Each combo In {FtInComboCommon, FtInComboHipVal, FtInComboRidge, FtInComboLedger, FtInComboFascia, FtInComboAltFascia}
+            combo.BaseUnits = If(metric, SYVEZA.FtInConverter.BaseUnit.MillimeterBase, SYVEZA.FtInConverter.BaseUnit.InchBase)
+            combo.DisplayUnits = If(metric, SYVEZA.FtInConverter.FtInUnits.Millimeters, SYVEZA.FtInConverter.FtInUnits.FractionalInches)
+            combo.Items.Clear()
+            For i = 0 To names.Length - 1
+                combo.Items.Add(New SYVEZA.FtInListItem(names(i), If(metric, If(i < 5, 19, 38), If(i < 5, 0.75F, 1.5F)), depths(i Mod 5)))
+            Next
+        Next
+        ComboBoxSpacing1.Items.Clear()
+        If metric Then
+            ComboBoxSpacing1.Items.AddRange(New Object() {New ListItem("300 mm", 300), New ListItem("400 mm", 400), New ListItem("600 mm", 600)})
+        Else
+            ComboBoxSpacing1.Items.AddRange(New Object() {New ListItem("12""", 12), New ListItem("16""", 16), New ListItem("19.2""", 19.2F), New ListItem("24""", 24)})
+        End If
+    End Sub
+
+    Private Sub MenuUnitsRiseOverRun_Click(ByVal sender As Object, ByVal e As EventArgs)
+        SetSlopeMode(Roof_Library.Slope.SlopeMode.RiseOverRun)
+    End Sub
+
+    Private Sub MenuUnitsDegrees_Click(ByVal sender As Object, ByVal e As EventArgs)
+        SetSlopeMode(Roof_Library.Slope.SlopeMode.Degrees)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the rise and run boxes or the degree boxes for both slopes and stores the choice.
+    ''' </summary>
+    Private Sub SetSlopeMode(ByVal mode As Roof_Library.Slope.SlopeMode)
+        Dim degrees = mode = Roof_Library.Slope.SlopeMode.Degrees
+        MenuUnitsRiseOverRun.Checked = Not degrees
+        MenuUnitsDegrees.Checked = degrees
+        FtInComboSlope.Visible = Not degrees
+        FtInComboAltSlope.Visible = Not degrees
+        ComboBoxSlope.Visible = degrees
+        ComboBoxAltSlope.Visible = degrees
+        Settings.SlopeUnits = mode.ToString()
+        If mRoof IsNot Nothing Then CalculateRoof()
+    End Sub
+
+    Private Sub LineColor_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Settings.LineColor = CheckColorItem(sender)
+        DrawVisibleTab()
+    End Sub
+
+    Private Sub BackgroundColor_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Settings.BackColor = CheckColorItem(sender)
+        DrawVisibleTab()
+    End Sub
+
+    ''' <summary>
+    ''' The dimension colour is both the dimension lines' and their text's.
+    ''' </summary>
+    Private Sub DimensionColor_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Settings.DimensionLineColor = CheckColorItem(sender)
+        Settings.DimensionTextColor = Settings.DimensionLineColor
+        DrawVisibleTab()
+    End Sub
+
+    Private Sub TextColor_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Settings.TextColor = CheckColorItem(sender)
+        DrawVisibleTab()
+    End Sub
+
+    ''' <summary>
+    ''' Checks the colour item and unchecks its neighbours; returns the colour its text names.
+    ''' </summary>
+    Private Function CheckColorItem(ByVal sender As Object) As Color
+        Dim item = DirectCast(sender, ToolStripMenuItem)
+        For Each other In item.Owner.Items.OfType(Of ToolStripMenuItem)()
+            other.Checked = other Is item
+        Next
+        Return Color.FromName(item.Text.Replace(" ", ""))
+    End Function
+
+    ''' <summary>
+    ''' Checks the item of a colour menu that names the colour.
+    ''' </summary>
+    Private Sub CheckColor(ByVal menu As ToolStripMenuItem, ByVal value As Color)
+        For Each item In menu.DropDownItems.OfType(Of ToolStripMenuItem)()
+            item.Checked = Color.FromName(item.Text.Replace(" ", "")).ToArgb() = value.ToArgb()
+        Next
+    End Sub
+
+#End Region
+
+#Region "Printing"
+
+    ''' <summary>
+    ''' Page Setup edits pd's page settings.
+    ''' </summary>
+    Private Sub Frm1_PageSetupFirstUser(ByVal sender As Object, ByVal e As EventArgs)
+        pageSetup.Document = pd
+        ShowPrintDialog(pageSetup)
+    End Sub
+
+    Private Sub Frm1_MenuFilePrintPreview_Click(ByVal sender As Object, ByVal e As EventArgs)
+        mPrintAll = False
+        printPreview.Document = pd
+        ShowPrintDialog(printPreview)
+    End Sub
+
+    Private Sub MenuFilePrintPreviewAll_Click(ByVal sender As Object, ByVal e As EventArgs)
+        mPrintAll = True
+        printPreview.Document = pd
+        ShowPrintDialog(printPreview)
+    End Sub
+
+    Private Sub Frm1_MenuFilePrint_Click(ByVal sender As Object, ByVal e As EventArgs)
+        mPrintAll = False
+        If ShowPrintDialog(printerSetup) = DialogResult.OK Then pd.Print()
+    End Sub
+
+    Private Sub ToolStripPrint_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Frm1_MenuFilePrint_Click(sender, e)
+    End Sub
+
+    Private Sub Frm1_MenuFilePrintAll(ByVal sender As Object, ByVal e As EventArgs)
+        mPrintAll = True
+        If ShowPrintDialog(printerSetup) = DialogResult.OK Then pd.Print()
+    End Sub
+
+    Private Sub MenuFilePrintAllBlack_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Settings.PrintAllAsBlack = Not Settings.PrintAllAsBlack
+        MenuFilePrintAllBlack.Checked = Settings.PrintAllAsBlack
+    End Sub
+
+    ''' <summary>
+    ''' Shows a print dialog; a missing printer goes to the status bar.
+    ''' </summary>
+    Private Function ShowPrintDialog(ByVal dialog As CommonDialog) As DialogResult
+        Try
+            Return dialog.ShowDialog(Me)
+        Catch ex As Exception When TypeOf ex Is Printing.InvalidPrinterException OrElse TypeOf ex Is NotImplementedException
+            ToolStripStatusLabel1.Text = ex.Message
+            Return DialogResult.Cancel
+        End Try
+    End Function
+
+    Private Function ShowPrintDialog(ByVal dialog As Form) As DialogResult
+        Try
+            Return dialog.ShowDialog(Me)
+        Catch ex As Exception When TypeOf ex Is Printing.InvalidPrinterException OrElse TypeOf ex Is NotImplementedException
+            ToolStripStatusLabel1.Text = ex.Message
+            Return DialogResult.Cancel
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Every page is landscape with the default margin on each side.
+    ''' </summary>
+    Private Sub PrintDocument_QueryPageSettingsFirstUser(ByVal sender As Object, ByVal e As Printing.QueryPageSettingsEventArgs)
+        Dim margin = CInt(defaultMargin * 100)
+        e.PageSettings.Landscape = True
+        e.PageSettings.Margins = New Printing.Margins(margin, margin, margin, margin)
+    End Sub
+
+    Private Sub pd_BeginPrint(ByVal sender As Object, ByVal e As Printing.PrintEventArgs)
+        mPrintPage = If(mPrintAll, 0, Math.Max(0, Array.IndexOf(DrawingTabs(), TabControl1.SelectedTab)))
+    End Sub
+
+    Private Sub pd_EndPrint(ByVal sender As Object, ByVal e As Printing.PrintEventArgs)
+        ToolStripStatusLabel1.Text = If(e.PrintAction = Printing.PrintAction.PrintToPreview, "Preview ready", "Printed")
+    End Sub
+
+    ''' <summary>
+    ''' Draws one page: the visible tab, or with Print All the design and then each member.
+    ''' </summary>
+    Private Sub pd_PrintPage(ByVal sender As Object, ByVal e As Printing.PrintPageEventArgs) Handles pd.PrintPage
+        Try
+            FtInDrawGraphix.Destination = If(pd.PrintController.IsPreview, SYVEZA.FtInDraw.DestinationType.PrintPreview, SYVEZA.FtInDraw.DestinationType.Printer)
+            FtInDrawGraphix.PageBounds = e.PageBounds
+            FtInDrawGraphix.MarginBounds = e.MarginBounds
+            FtInDrawGraphix.Landscape = e.PageSettings.Landscape
+            FtInDrawGraphix.Canvas = e.Graphics
+            DrawTab(FtInDrawGraphix, mPrintPage, True)
+            FtInDrawGraphix.PlayDrawing()
+        Catch ex As NotImplementedException
+            ToolStripStatusLabel1.Text = ex.Message
+        End Try
+        mPrintPage += 1
+        e.HasMorePages = mPrintAll AndAlso mPrintPage <= mRoof.Members.Count
+    End Sub
+
+#End Region
+
+#Region "DXF, save and open"
+
+    ''' <summary>
+    ''' Asks for a DXF file and drawing scale, exports the visible tab and keeps the scale.
+    ''' </summary>
+    Private Sub Frm1_MenuFileExportDXF(ByVal sender As Object, ByVal e As EventArgs)
+        Dim metric = mRoof.Units = Roof_Library.RoofBase.Unit.Metric
+        Using dialog As New Easy_Rafters.CustomControls.DXFSaveDialogControl() With { _
+                .Units = If(metric, GraphicsUnit.Millimeter, GraphicsUnit.Inch), _
+                .DrawingScale = If(metric, Settings.MetricDrawingScale, Settings.DrawingScale)}
+            dialog.MSDialog.Filter = "DXF files (*.dxf)|*.dxf"
+            dialog.MSDialog.DefaultExt = "dxf"
+            If dialog.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            If metric Then Settings.MetricDrawingScale = dialog.DrawingScale Else Settings.DrawingScale = dialog.DrawingScale
+            ExportDxf(dialog.MSDialog.FileName, dialog.DrawingScale)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Draws the visible tab into a DXF file at the drawing scale.
+    ''' </summary>
+    Friend Sub ExportDxf(ByVal fileName As String, ByVal drawingScale As Integer)
+        FtInDrawGraphixDxf = New SYVEZA.FtInDrawNetDxf()
+        FtInDrawGraphixDxf.DrawingScale = drawingScale
+        DrawTab(FtInDrawGraphixDxf, Math.Max(0, Array.IndexOf(DrawingTabs(), TabControl1.SelectedTab)), False)
+        FtInDrawGraphixDxf.EndDrawing()
+        FtInDrawGraphixDxf.Save(fileName)
+        ToolStripStatusLabel1.Text = "Exported " & IO.Path.GetFileName(fileName)
+    End Sub
+
+    Private Sub MenuFileSave_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using dialog As New SaveFileDialog() With {.Filter = "Saved roofs (*.xml)|*.xml", .DefaultExt = "xml"}
+            If dialog.ShowDialog(Me) = DialogResult.OK Then SaveRoof(dialog.FileName)
+        End Using
+    End Sub
+
+    Private Sub Frm1_MenuFileOpen(ByVal sender As Object, ByVal e As EventArgs)
+        Using dialog As New OpenFileDialog() With {.Filter = "Saved roofs (*.xml)|*.xml|All files (*.*)|*.*"}
+            If dialog.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            Dim message = OpenRoof(dialog.FileName)
+            If message IsNot Nothing Then MessageBox.Show(Me, message, Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Saves the current roof, its type, units, slope mode and project title.
+    ''' </summary>
+    Friend Sub SaveRoof(ByVal fileName As String)
+        Dim saved As New Easy_Rafters.SavedRoof()
+        CopyProperties(mRoof, saved)
+        saved.RoofType = RoofTypeNames(Array.IndexOf(RoofTypes, mRoof.GetType()))
+        saved.SlopeMode = CType([Enum].Parse(GetType(Roof_Library.Slope.SlopeMode), Settings.SlopeUnits), Roof_Library.Slope.SlopeMode)
+        saved.ProjectTitle = MenuProjectTitleTextBox1.Text
+        IO.File.WriteAllText(fileName, saved.Serialize())
+        ToolStripStatusLabel1.Text = "Saved " & IO.Path.GetFileName(fileName)
+    End Sub
+
+    ''' <summary>
+    ''' Opens a saved roof. Returns Nothing, or the message why the file was refused (then
+    ''' nothing changes).
+    ''' </summary>
+    Friend Function OpenRoof(ByVal fileName As String) As String
+        Dim saved As Easy_Rafters.SavedRoof
+        Try
+            saved = Easy_Rafters.SavedRoof.Deserialize(IO.File.ReadAllText(fileName))
+        Catch ex As InvalidOperationException
+            Return IO.Path.GetFileName(fileName) & " is not a saved roof."
+        End Try
+        Dim index = Array.IndexOf(RoofTypeNames, saved.RoofType)
+        If index < 0 Then Return IO.Path.GetFileName(fileName) & " is not a saved roof."
+        Dim roof = CType(Activator.CreateInstance(RoofTypes(index)), Roof_Library.RoofBase)
+        CopyProperties(saved, roof)
+        MenuProjectTitleTextBox1.Text = saved.ProjectTitle
+        SetLengthUnits(roof.Units)
+        SetSlopeMode(saved.SlopeMode)
+        FillInputs(roof)
+        CalculateRoof()
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Copies each property of source that target has under the same name and type.
+    ''' </summary>
+    Private Shared Sub CopyProperties(ByVal source As Object, ByVal target As Object)
+        For Each p In target.GetType().GetProperties()
+            Dim q = source.GetType().GetProperty(p.Name)
+            If q IsNot Nothing AndAlso q.CanRead AndAlso p.CanWrite AndAlso p.PropertyType.IsAssignableFrom(q.PropertyType) Then
+                p.SetValue(target, q.GetValue(source, Nothing), Nothing)
+            End If
+        Next
+    End Sub
+
+#End Region
+
+#Region "Help and licence"
+
+    ''' <summary>
+    ''' Opening the Help menu offers Deactivate License only to an activated copy.
+    ''' </summary>
+    Private Sub Frm1_MenuHelp(ByVal sender As Object, ByVal e As EventArgs)
+        DeactivateLicenseToolStripMenuItem.Enabled = Not mDemo
+    End Sub
+
+    Private Sub MenuHelpContents_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Help.ShowHelp(Me, HelpProvider1.HelpNamespace)
+    End Sub
+
+    Private Sub MenuHelpAbout_Click(ByVal sender As Object, ByVal e As EventArgs)
+        MessageBox.Show(Me, My.Application.Info.Title & Environment.NewLine & "Version " & My.Application.Info.Version.ToString(), _
+                        "About " & My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    ''' <summary>
+    ''' Validates the stored licence; anything but VALID runs the copy as a demo.
+    ''' </summary>
+    Private Sub CheckLicense()
+        Dim validator As New SYVEZA.LicenseValidator() With {.LicenseTemplate = license}
+        Dim status = validator.ValidateLicense(Settings.License)
+        If status = SYVEZA.LicenseStatus.VALID Then license = DirectCast(validator.LicenseTemplate, SYVEZA.MyLicense)
+        SetDemo(status <> SYVEZA.LicenseStatus.VALID)
+    End Sub
+
+    ''' <summary>
+    ''' Title and status bar tell a demo copy; its session ends with TimerDemo, while an activated
+    ''' copy checks its licence again with the other two timers.
+    ''' </summary>
+    Private Sub SetDemo(ByVal demo As Boolean)
+        mDemo = demo
+        Text = My.Application.Info.Title & If(demo, " - Demo", "")
+        ToolStripStatusLabel2.Text = If(demo, "Demo", "Licensed")
+        TimerDemo.Enabled = demo
+        TimerLicenseCheck.Enabled = Not demo
+        TimerExpiration.Enabled = Not demo
+    End Sub
+
+    Private Sub TimerDemo_Tick(ByVal sender As Object, ByVal e As EventArgs)
+        TimerDemo.Stop()
+        MessageBox.Show(Me, "The demo session has ended.", Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Close()
+    End Sub
+
+    Private Sub TimerLicenseCheck_Tick(ByVal sender As Object, ByVal e As EventArgs)
+        CheckLicense()
+    End Sub
+
+    Private Sub TimerExpiration_Tick(ByVal sender As Object, ByVal e As EventArgs)
+        If license.ExpirationDate.HasValue AndAlso license.ExpirationDate.Value < Date.Now Then SetDemo(True)
+    End Sub
+
+    ''' <summary>
+    ''' Deactivates the licence on the server, forgets it and returns to demo.
+    ''' </summary>
+    Private Sub DeactivateLicenseToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim done = Globals.LicenseActivator.Deactivate(Settings.License)
+        Settings.License = ""
+        SetDemo(True)
+        ToolStripStatusLabel1.Text = If(done, "The licence has been deactivated.", "The server did not confirm the deactivation.")
+    End Sub
+
+#End Region
+
+
 ''' <summary>
 ''' Values are explicit, so anything stored or compared must use 10 and 117, not positions 0 and 1.
 ''' </summary>
