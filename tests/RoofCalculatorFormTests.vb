@@ -1,0 +1,116 @@
+Imports System.Reflection
+Imports Dialogs
+Imports Roof_Library
+
+''' <summary>
+''' The main window's jobs, through the real form under Xvfb: its handlers are called with a sender
+''' and EventArgs as the controls would call them; the dialogs are passed by calling the routines
+''' the handlers call after them.
+''' </summary>
+Public Class RoofCalculatorFormTests
+    Implements IDisposable
+
+    Private ReadOnly form As New RoofCalculatorForm()
+    Private ReadOnly folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+
+    Public Sub New()
+        form.Show()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        form.Dispose()
+        Directory.Delete(folder, True)
+    End Sub
+
+    Private Function Field(Of T)(name As String) As T
+        Return CType(GetType(RoofCalculatorForm).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form), T)
+    End Function
+
+    Private Function [Call](name As String, ParamArray args As Object()) As Object
+        Return GetType(RoofCalculatorForm).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, args)
+    End Function
+
+    Private ReadOnly Property Roof As RoofBase
+        Get
+            Return Field(Of RoofBase)("mRoof")
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Leaves a length box after typing, as the user would: the box parses and raises Leave.
+    ''' </summary>
+    Private Sub TypeInto(box As SYVEZA.FtInTextBox, text As String)
+        box.Text = text
+        GetType(SYVEZA.FtInTextBox).GetMethod("OnLeave", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(box, {EventArgs.Empty})
+    End Sub
+
+    <Theory>
+    <InlineData("ToolStripGable", GetType(GableRoof), 1)>
+    <InlineData("ToolStripShed", GetType(ShedRoof), 2)>
+    <InlineData("ToolStripSaltbox", GetType(SaltboxRoof), 2)>
+    <InlineData("ToolStripHip", GetType(HipRoof), 5)>
+    <InlineData("ToolStripValley", GetType(ValleyRoof), 6)>
+    <InlineData("ToolStripBlindValley", GetType(BlindValleyRoof), 4)>
+    <InlineData("ToolStripPolygon", GetType(PolygonRoof), 3)>
+    <InlineData("ToolStripGambrel", GetType(GambrelRoof), 2)>
+    <InlineData("ToolStripBay", GetType(BayRoof), 4)>
+    Public Sub RoofTypeButtonGivesThatRoofWithItsMembersAndTabs(button As String, type As Type, members As Integer)
+        [Call]("Frm1_ToolStripGable_Click", Field(Of ToolStripButton)(button), EventArgs.Empty)
+        Assert.IsType(type, Roof)
+        Assert.Equal(members, Roof.Members.Count)
+        Assert.Equal({"Design"}.Concat(Roof.Members.Select(Function(m) m.Name)), form.TabControl1.TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
+    End Sub
+
+    <Fact>
+    Public Sub LeavingAnInputRecalculatesAndABadOneKeepsTheLastGoodRoof()
+        TypeInto(form.FtInTextWidth, "30'")
+        Assert.Equal(360, Roof.Width)
+        Dim good = Roof
+        TypeInto(form.FtInTextWidth, "wide")
+        Assert.Same(good, Roof)
+        Assert.Contains("width", form.ToolStripStatusLabel1.Text)
+    End Sub
+
+    <Fact>
+    Public Sub MetricConvertsTheValuesAndImperialConvertsThemBack()
+        [Call]("MenuUnitsMetric_Click", form.MenuUnitsMetric, EventArgs.Empty)
+        Assert.Equal(RoofBase.Unit.Metric, Roof.Units)
+        Assert.Equal(288 * 25.4, Roof.Width, 1)
+        Assert.Equal(304.8, form.FtInTextOverhang.Value, 1)
+        [Call]("MenuUnitsImperial_Click", form.MenuUnitsImperial, EventArgs.Empty)
+        Assert.Equal(288, Roof.Width, 2)
+    End Sub
+
+    <Fact>
+    Public Sub SaveAndOpenGiveBackTheSameRoof()
+        [Call]("Frm1_ToolStripGable_Click", form.ToolStripHip, EventArgs.Empty)
+        TypeInto(form.FtInTextWidth, "26'")
+        Dim file = Path.Combine(folder, "hip.xml")
+        form.SaveRoof(file)
+        [Call]("Frm1_ToolStripGable_Click", form.ToolStripGable, EventArgs.Empty)
+        Assert.Null(form.OpenRoof(file))
+        Assert.IsType(Of HipRoof)(Roof)
+        Assert.Equal(312, Roof.Width)
+        Assert.Equal(5, Roof.Members.Count)
+    End Sub
+
+    <Fact>
+    Public Sub AFileThatIsNotASavedRoofIsRefusedWithoutChangingTheRoof()
+        Dim file = Path.Combine(folder, "other.xml")
+        IO.File.WriteAllText(file, "<Drawing><Line/></Drawing>")
+        Dim before = Roof
+        Assert.Contains("not a saved roof", form.OpenRoof(file))
+        Assert.Same(before, Roof)
+    End Sub
+
+    <Fact>
+    Public Sub DxfExportWritesTheVisibleTabsDrawing()
+        form.TabControl1.SelectedIndex = 1
+        Dim file = Path.Combine(folder, "rafter.dxf")
+        form.ExportDxf(file, 48)
+        Dim dxf = IO.File.ReadAllText(file)
+        Assert.Contains("Common Rafter", dxf)
+        Assert.Contains("LINE", dxf)
+    End Sub
+
+End Class
