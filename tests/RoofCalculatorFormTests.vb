@@ -55,7 +55,7 @@ Public Class RoofCalculatorFormTests
     <InlineData("ToolStripGambrel", GetType(GambrelRoof), 2)>
     <InlineData("ToolStripBay", GetType(BayRoof), 4)>
     Public Sub RoofTypeButtonGivesThatRoofWithItsMembersAndTabs(button As String, type As Type, members As Integer)
-        [Call]("Frm1_ToolStripGable_Click", Field(Of ToolStripButton)(button), EventArgs.Empty)
+        [Call]("Frm1_ToolStripGable_Click", GetType(RoofCalculatorForm).GetProperty(button, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form), EventArgs.Empty)
         Assert.IsType(type, Roof)
         Assert.Equal(members, Roof.Members.Count)
         Assert.Equal({"Design"}.Concat(Roof.Members.Select(Function(m) m.Name)), form.TabControl1.TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
@@ -63,8 +63,8 @@ Public Class RoofCalculatorFormTests
 
     <Fact>
     Public Sub LeavingAnInputRecalculatesAndABadOneKeepsTheLastGoodRoof()
-        TypeInto(form.FtInTextWidth, "30'")
-        Assert.Equal(360, Roof.Width)
+        TypeInto(form.FtInTextWidth, "30 Feet")
+        Assert.Equal(360.0F, Roof.Width)
         Dim good = Roof
         TypeInto(form.FtInTextWidth, "wide")
         Assert.Same(good, Roof)
@@ -78,19 +78,19 @@ Public Class RoofCalculatorFormTests
         Assert.Equal(288 * 25.4, Roof.Width, 1)
         Assert.Equal(304.8, form.FtInTextOverhang.Value, 1)
         [Call]("MenuUnitsImperial_Click", form.MenuUnitsImperial, EventArgs.Empty)
-        Assert.Equal(288, Roof.Width, 2)
+        Assert.Equal(288.0, Roof.Width, 2)
     End Sub
 
     <Fact>
     Public Sub SaveAndOpenGiveBackTheSameRoof()
         [Call]("Frm1_ToolStripGable_Click", form.ToolStripHip, EventArgs.Empty)
-        TypeInto(form.FtInTextWidth, "26'")
+        TypeInto(form.FtInTextWidth, "26 Feet")
         Dim file = Path.Combine(folder, "hip.xml")
         form.SaveRoof(file)
         [Call]("Frm1_ToolStripGable_Click", form.ToolStripGable, EventArgs.Empty)
         Assert.Null(form.OpenRoof(file))
         Assert.IsType(Of HipRoof)(Roof)
-        Assert.Equal(312, Roof.Width)
+        Assert.Equal(312.0F, Roof.Width)
         Assert.Equal(5, Roof.Members.Count)
     End Sub
 

@@ -5,6 +5,7 @@ Imports System.Runtime.InteropServices
 Imports SYVEZA.LicenseActivator
 Imports Roof_Library.MemberProperties
 
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Tests")>
 Namespace Dialogs
 Public Class RoofCalculatorForm
     Private mIsClosing As Boolean
@@ -404,8 +405,8 @@ Public Class RoofCalculatorForm
             ComboBoxAltSlope.Items.Add(degrees.ToString())
         Next
         For Each combo In {FtInComboSlope, FtInComboAltSlope}
-            For rise = 1 To 24
-                combo.Items.Add(New SYVEZA.FtInListItem(rise & "/12", rise, 12))
+            For n = 1 To 24
+                combo.Items.Add(New SYVEZA.FtInListItem(n & "/12", n, 12))
             Next
         Next
         HelpProvider1.HelpNamespace = IO.Path.Combine(Application.StartupPath, "RoofCalculatorHelp.html")
@@ -1033,7 +1034,7 @@ Public Class RoofCalculatorForm
         For i = 1 To pages.Length - 1
             If i <= mRoof.Members.Count Then pages(i).Text = mRoof.Members(i - 1).Name
         Next
-        TabControl1.ShowTabs(mRoof.Members.Count + 1)
+        TabControl1.ShowPages(mRoof.Members.Count + 1)
     End Sub
 
     Private Function DrawingTabs() As TabPage()
@@ -1081,7 +1082,7 @@ Public Class RoofCalculatorForm
             FtInDrawGraphix.Canvas = Graphics.FromImage(image)
             DrawTab(FtInDrawGraphix, Array.IndexOf(DrawingTabs(), TabControl1.SelectedTab), False)
             FtInDrawGraphix.PlayDrawing()
-        Catch ex As NotImplementedException
+        Catch ex As Exception
             ToolStripStatusLabel1.Text = ex.Message
         End Try
         If box.Image IsNot Nothing Then box.Image.Dispose()
