@@ -405,6 +405,8 @@ Public Class RoofCalculatorForm
             ComboBoxAltSlope.Items.Add(degrees.ToString())
         Next
         For Each combo In {FtInComboSlope, FtInComboAltSlope}
+            combo.DisplayUnits = SYVEZA.FtInConverter.FtInUnits.FractionalInches
+            combo.ShowUnits = False
             For n = 1 To 24
                 combo.Items.Add(New SYVEZA.FtInListItem(n & "/12", n, 12))
             Next
