@@ -49,7 +49,7 @@ Public Class RoofCalculatorFormTests
     <InlineData("ToolStripShed", GetType(ShedRoof), 2)>
     <InlineData("ToolStripSaltbox", GetType(SaltboxRoof), 2)>
     <InlineData("ToolStripHip", GetType(HipRoof), 5)>
-    <InlineData("ToolStripValley", GetType(ValleyRoof), 6)>
+    <InlineData("ToolStripValley", GetType(ValleyRoof), 5)>
     <InlineData("ToolStripBlindValley", GetType(BlindValleyRoof), 4)>
     <InlineData("ToolStripPolygon", GetType(PolygonRoof), 3)>
     <InlineData("ToolStripGambrel", GetType(GambrelRoof), 2)>

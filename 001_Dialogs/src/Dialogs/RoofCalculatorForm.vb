@@ -794,6 +794,35 @@ Public Class RoofCalculatorForm
                 .RearFasciaBoard = ReadLumber(FtInComboAltFascia)
                 .RearRafter.Lumber = ReadLumber(FtInComboCommon)
             End With
+        ElseIf TypeOf roof Is Roof_Library.HipRoof Then
+            With DirectCast(roof, Roof_Library.HipRoof)
+                .HipEndSlope = If(CheckBoxAltSlope.Checked, ReadSlope(FtInComboAltSlope, ComboBoxAltSlope), Nothing)
+                .Correction = CType(Math.Max(0, ComboBoxHipCorrection.SelectedIndex), Roof_Library.HipRoof.HipCorrection)
+                .HipRafter.Lumber = ReadLumber(FtInComboHipVal)
+            End With
+        ElseIf TypeOf roof Is Roof_Library.ValleyRoof Then
+            With DirectCast(roof, Roof_Library.ValleyRoof)
+                .MinorWidth = FtInTextAltWidth.Value
+                .AltSlope = If(CheckBoxAltSlope.Checked, ReadSlope(FtInComboAltSlope, ComboBoxAltSlope), Nothing)
+                .LongValleyRafter.Lumber = ReadLumber(FtInComboHipVal)
+            End With
+        ElseIf TypeOf roof Is Roof_Library.BlindValleyRoof Then
+            With DirectCast(roof, Roof_Library.BlindValleyRoof)
+                .UnderRoofSlope = ReadSlope(FtInComboAltSlope, ComboBoxAltSlope)
+                .BlindValleyPlate.Lumber = ReadLumber(FtInComboHipVal)
+            End With
+        ElseIf TypeOf roof Is Roof_Library.PolygonRoof Then
+            With DirectCast(roof, Roof_Library.PolygonRoof)
+                .NumberOfSides = ComboBoxNumberOfSides.SelectedIndex + 3
+                .PolygonHipRafter.Lumber = ReadLumber(FtInComboHipVal)
+            End With
+        ElseIf TypeOf roof Is Roof_Library.BayRoof Then
+            With DirectCast(roof, Roof_Library.BayRoof)
+                .Projection = FtInTextAltWidth.Value
+                .BayAngle = mBayAngle
+                .Ledger = ReadLumber(FtInComboLedger)
+                .BayHipRafter.Lumber = ReadLumber(FtInComboHipVal)
+            End With
         ElseIf TypeOf roof Is Roof_Library.GambrelRoof Then
             With DirectCast(roof, Roof_Library.GambrelRoof)
                 .Style = CType(Math.Max(0, ComboBoxGamrelType.SelectedIndex), Roof_Library.GambrelRoof.GambrelType)
@@ -873,6 +902,38 @@ Public Class RoofCalculatorForm
                 FtInTextRearKneewall.Enabled = .RearKneeWall
                 FillLumber(.RearFasciaBoard, FtInComboAltFascia)
             End With
+        ElseIf TypeOf roof Is Roof_Library.HipRoof Then
+            With DirectCast(roof, Roof_Library.HipRoof)
+                CheckBoxAltSlope.Checked = .HipEndSlope IsNot Nothing
+                FillSlope(If(.HipEndSlope, .Slope), FtInComboAltSlope, ComboBoxAltSlope)
+                ComboBoxHipCorrection.SelectedIndex = .Correction
+                FillLumber(.HipRafter.Lumber, FtInComboHipVal)
+            End With
+        ElseIf TypeOf roof Is Roof_Library.ValleyRoof Then
+            With DirectCast(roof, Roof_Library.ValleyRoof)
+                FtInTextAltWidth.Value = .MinorWidth
+                CheckBoxAltSlope.Checked = .AltSlope IsNot Nothing
+                FillSlope(If(.AltSlope, .Slope), FtInComboAltSlope, ComboBoxAltSlope)
+                FillLumber(.LongValleyRafter.Lumber, FtInComboHipVal)
+            End With
+        ElseIf TypeOf roof Is Roof_Library.BlindValleyRoof Then
+            With DirectCast(roof, Roof_Library.BlindValleyRoof)
+                FillSlope(.UnderRoofSlope, FtInComboAltSlope, ComboBoxAltSlope)
+                FillLumber(.BlindValleyPlate.Lumber, FtInComboHipVal)
+            End With
+        ElseIf TypeOf roof Is Roof_Library.PolygonRoof Then
+            With DirectCast(roof, Roof_Library.PolygonRoof)
+                ComboBoxNumberOfSides.SelectedIndex = .NumberOfSides - 3
+                FillLumber(.PolygonHipRafter.Lumber, FtInComboHipVal)
+            End With
+        ElseIf TypeOf roof Is Roof_Library.BayRoof Then
+            With DirectCast(roof, Roof_Library.BayRoof)
+                FtInTextAltWidth.Value = .Projection
+                mBayAngle = .BayAngle
+                ComboBoxBayAngle.Text = .BayAngle.ToString()
+                FillLumber(.Ledger, FtInComboLedger)
+                FillLumber(.BayHipRafter.Lumber, FtInComboHipVal)
+            End With
         ElseIf TypeOf roof Is Roof_Library.GambrelRoof Then
             With DirectCast(roof, Roof_Library.GambrelRoof)
                 ComboBoxGamrelType.SelectedIndex = .Style
@@ -919,17 +980,17 @@ Public Class RoofCalculatorForm
                 used = {LabelAltWidth, LabelAltSlope, LabelOverhangsEqual, LabelAltOverhang, LabelRearHeel, LabelRearSeat, LabelRearKneewall, LabelRidge, LabelAltFascia}
                 SetAltLabels("Rear Span", "Rear Slope", "Rear Overhang", "", "Rear Fascia")
             Case 3 ' Hip
-                used = {LabelAltSlope, LabelOverhangsEqual, LabelAltOverhang, LabelHipCorrection, LabelSpacing1, LabelHipVal, LabelRidge}
-                SetAltLabels("", "Hip End Slope", "Hip End Overhang", "Hip", "")
+                used = {LabelAltSlope, LabelHipCorrection, LabelSpacing1, LabelHipVal, LabelRidge}
+                SetAltLabels("", "Hip End Slope", "", "Hip", "")
             Case 4 ' Valley
-                used = {LabelAltWidth, LabelAltSlope, LabelOverhangsEqual, LabelAltOverhang, LabelSpacing1, LabelHipVal, LabelRidge}
-                SetAltLabels("Minor Span", "Minor Slope", "Minor Overhang", "Valley", "")
+                used = {LabelAltWidth, LabelAltSlope, LabelSpacing1, LabelHipVal, LabelRidge}
+                SetAltLabels("Minor Span", "Minor Slope", "", "Valley", "")
             Case 5 ' Blind Valley
                 used = {LabelAltSlope, LabelSpacing1, LabelHipVal, LabelRidge}
                 SetAltLabels("", "Main Roof Slope", "", "Plate", "")
                 LabelWidth.Text = "Minor Span"
             Case 6 ' Polygon
-                used = {LabelNumberOfSides, LabelHipCorrection, LabelSpacing1, LabelHipVal}
+                used = {LabelNumberOfSides, LabelSpacing1, LabelHipVal}
                 SetAltLabels("", "", "", "Hip", "")
                 LabelWidth.Text = "Inner Diameter"
             Case 7 ' Gambrel
@@ -937,7 +998,7 @@ Public Class RoofCalculatorForm
                 SetAltLabels("", "Lower Slope", "", "", "")
                 LabelLedger.Text = "Purlin"
             Case 8 ' Bay
-                used = {LabelBayAngle, LabelAltWidth, LabelHipCorrection, LabelSpacing1, LabelHipVal, LabelLedger}
+                used = {LabelBayAngle, LabelAltWidth, LabelSpacing1, LabelHipVal, LabelLedger}
                 SetAltLabels("Projection", "", "", "Hip", "")
                 LabelWidth.Text = "Front Wall"
         End Select
@@ -1369,6 +1430,10 @@ Public Class RoofCalculatorForm
         saved.RoofType = RoofTypeNames(Array.IndexOf(RoofTypes, mRoof.GetType()))
         saved.SlopeMode = CType([Enum].Parse(GetType(Roof_Library.Slope.SlopeMode), Settings.SlopeUnits), Roof_Library.Slope.SlopeMode)
         saved.ProjectTitle = MenuProjectTitleTextBox1.Text
+        If TypeOf mRoof Is Roof_Library.GambrelRoof Then
+            saved.GambrelType = DirectCast(mRoof, Roof_Library.GambrelRoof).Style
+            saved.GambrelJointType = DirectCast(mRoof, Roof_Library.GambrelRoof).JointType
+        End If
         IO.File.WriteAllText(fileName, saved.Serialize())
         ToolStripStatusLabel1.Text = "Saved " & IO.Path.GetFileName(fileName)
     End Sub
@@ -1388,6 +1453,10 @@ Public Class RoofCalculatorForm
         If index < 0 Then Return IO.Path.GetFileName(fileName) & " is not a saved roof."
         Dim roof = CType(Activator.CreateInstance(RoofTypes(index)), Roof_Library.RoofBase)
         CopyProperties(saved, roof)
+        If TypeOf roof Is Roof_Library.GambrelRoof Then
+            DirectCast(roof, Roof_Library.GambrelRoof).Style = saved.GambrelType
+            DirectCast(roof, Roof_Library.GambrelRoof).JointType = saved.GambrelJointType
+        End If
         MenuProjectTitleTextBox1.Text = saved.ProjectTitle
         SetLengthUnits(roof.Units)
         SetSlopeMode(saved.SlopeMode)
@@ -1446,6 +1515,7 @@ Public Class RoofCalculatorForm
         mDemo = demo
         Text = My.Application.Info.Title & If(demo, " - Demo", "")
         ToolStripStatusLabel2.Text = If(demo, "Demo", "Licensed")
+        DeactivateLicenseToolStripMenuItem.Enabled = Not demo
         TimerDemo.Enabled = demo
         TimerLicenseCheck.Enabled = Not demo
         TimerExpiration.Enabled = Not demo
