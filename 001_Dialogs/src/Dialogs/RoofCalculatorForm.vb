@@ -873,6 +873,7 @@ Public Class RoofCalculatorForm
                 CheckBoxIncludeOverhang.Checked = .IncludeOverhang
             End With
             FillRoofInputs(roof)
+            LabelSpacing.Text = "Spacing " & ComboBoxSpacing1.Text
         Finally
             mFilling = False
         End Try
@@ -1050,8 +1051,10 @@ Public Class RoofCalculatorForm
     ''' A board from the thickness and depth boxes, named by the list item they match.
     ''' </summary>
     Private Function ReadLumber(ByVal combo As SYVEZA.FtInComboBox) As Roof_Library.Lumber
-        Dim item = combo.Items.OfType(Of SYVEZA.FtInListItem).FirstOrDefault(Function(i) i.LeftValue = combo.LeftValue AndAlso i.RightValue = combo.RightValue)
-        Return New Roof_Library.Lumber(If(item Is Nothing, combo.LeftValue.ToString("0.##") & "x" & combo.RightValue.ToString("0.##"), item.Text), combo.LeftValue, combo.RightValue)
+        For Each item As SYVEZA.FtInListItem In combo.Items
+            If item.LeftValue = combo.LeftValue AndAlso item.RightValue = combo.RightValue Then Return New Roof_Library.Lumber(item.Text, item.LeftValue, item.RightValue)
+        Next
+        Return New Roof_Library.Lumber(combo.LeftValue.ToString("0.##") & "x" & combo.RightValue.ToString("0.##"), combo.LeftValue, combo.RightValue)
     End Function
 
     Private Sub FillLumber(ByVal board As Roof_Library.Lumber, ByVal combo As SYVEZA.FtInComboBox)
