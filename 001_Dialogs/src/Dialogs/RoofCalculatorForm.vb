@@ -386,7 +386,8 @@ Public Class RoofCalculatorForm
         Dim index = ToolStripLayout.Items.IndexOf(LabelLastCommon) + 1
         ToolStripLayout.Items.Insert(index, New ToolStripControlHost(FtInTextLastCommon))
         ToolStripLayout.Items.Insert(ToolStripLayout.Items.IndexOf(LabelLastCommonMinor) + 1, New ToolStripControlHost(FtInTextLastCommonMinor))
-        For Each c As Control In {CheckBoxOCFromRidge, CheckBoxOCFromIntersect, CheckBoxIncludeOverhang}
+        For Each c As CheckBox In {CheckBoxOCFromRidge, CheckBoxOCFromIntersect, CheckBoxIncludeOverhang}
+            c.Size = c.PreferredSize
             ToolStripLayout.Items.Add(New ToolStripControlHost(c))
         Next
 
@@ -764,8 +765,9 @@ Public Class RoofCalculatorForm
             .RidgeBoard = ReadLumber(FtInComboRidge)
             .CommonRafter.Lumber = ReadLumber(FtInComboCommon)
             If ComboBoxSpacing1.SelectedItem IsNot Nothing Then .Spacing = CSng(DirectCast(ComboBoxSpacing1.SelectedItem, ListItem).Value)
-            .LastCommon = If(FtInTextLastCommon.Enabled, FtInTextLastCommon.Value, New Single?)
-            .LastCommonMinor = If(FtInTextLastCommonMinor.Enabled, FtInTextLastCommonMinor.Value, New Single?)
+            ' A last common of 0 means where that side's commons end.
+            .LastCommon = If(FtInTextLastCommon.Enabled AndAlso FtInTextLastCommon.Value > 0, FtInTextLastCommon.Value, New Single?)
+            .LastCommonMinor = If(FtInTextLastCommonMinor.Enabled AndAlso FtInTextLastCommonMinor.Value > 0, FtInTextLastCommonMinor.Value, New Single?)
             .OCFromRidge = CheckBoxOCFromRidge.Checked
             .OCFromIntersect = CheckBoxOCFromIntersect.Checked
             .IncludeOverhang = CheckBoxIncludeOverhang.Checked
@@ -871,6 +873,8 @@ Public Class RoofCalculatorForm
                 CheckBoxOCFromRidge.Checked = .OCFromRidge
                 CheckBoxOCFromIntersect.Checked = .OCFromIntersect
                 CheckBoxIncludeOverhang.Checked = .IncludeOverhang
+                FtInTextLastCommon.Enabled = If(TypeOf roof Is Roof_Library.ValleyRoof OrElse TypeOf roof Is Roof_Library.BlindValleyRoof, .OCFromIntersect, .OCFromRidge)
+                FtInTextLastCommonMinor.Enabled = FtInTextLastCommon.Enabled
             End With
             FillRoofInputs(roof)
             LabelSpacing.Text = "Spacing " & ComboBoxSpacing1.Text
@@ -1191,6 +1195,7 @@ Public Class RoofCalculatorForm
                          FtInTextLowerHeight, FtInTextLastCommon, FtInTextLastCommonMinor}
             box.BaseUnits = If(metric, SYVEZA.FtInConverter.BaseUnit.MillimeterBase, SYVEZA.FtInConverter.BaseUnit.InchBase)
             box.DisplayUnits = If(metric, SYVEZA.FtInConverter.FtInUnits.Millimeters, SYVEZA.FtInConverter.FtInUnits.FractionalFeetInches)
+            box.DecimalPlaces = If(metric, 0, 4)
         Next
         Dim names = If(metric, {"19x89", "19x140", "19x184", "19x235", "19x286", "38x89", "38x140", "38x184", "38x235", "38x286"}, _
                                {"1x4", "1x6", "1x8", "1x10", "1x12", "2x4", "2x6", "2x8", "2x10", "2x12"})
