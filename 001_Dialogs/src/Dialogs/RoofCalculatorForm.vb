@@ -1547,10 +1547,14 @@ Public Class RoofCalculatorForm
     ''' Deactivates the licence on the server, forgets it and returns to demo.
     ''' </summary>
     Private Sub DeactivateLicenseToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim done = Globals.LicenseActivator.Deactivate(Settings.License)
-        Settings.License = ""
-        SetDemo(True)
-        ToolStripStatusLabel1.Text = If(done, "The licence has been deactivated.", "The server did not confirm the deactivation.")
+        Try
+            Dim done = Globals.LicenseActivator.Deactivate(Settings.License)
+            Settings.License = ""
+            SetDemo(True)
+            ToolStripStatusLabel1.Text = If(done, "The licence has been deactivated.", "The server did not confirm the deactivation.")
+        Catch ex As SYVEZA.ValidationException
+            ToolStripStatusLabel1.Text = ex.LicenseStatus.ToString() & ": " & ex.Message
+        End Try
     End Sub
 
 #End Region
