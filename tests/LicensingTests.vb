@@ -2,6 +2,7 @@
 ''' The licence check (LicenseValidator) and the activation layer (LicenseActivator) against the
 ''' licence-server stand-in, which the tests start on the port of their endpoint (App.config).
 ''' </summary>
+<Collection("Licence server")>
 Public Class LicensingTests
     <Fact>
     Public Sub MadeUpLicenceIsRefused()
@@ -36,7 +37,7 @@ Public Class LicensingTests
         Return New SYVEZA.LicenseActivator(SYVEZA.HardwareInfo.GenerateUID())
     End Function
 
-    Private Shared Function StartServer() As IDisposable
+    Friend Shared Function StartServer() As IDisposable
         Using client As New SYVEZA.ActivationService.ActivationServiceSoapClient()
             Return New LicenseServer.Server(client.Endpoint.Address.Uri.Port)
         End Using
