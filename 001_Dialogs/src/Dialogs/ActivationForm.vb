@@ -66,7 +66,7 @@ Partial Public Class ActivationForm
             TextBox3.Text = "The activation was refused: " & mResult.Replace("_", " ").ToLower() & "." & vbCrLf & "This copy stays a demo."
         Else
             Settings.License = mResult
-            TextBox3.Text = "This copy is activated. Thank you."
+            TextBox3.Text = "The server issued a licence for this computer; it is stored."
         End If
     End Sub
 
