@@ -1,49 +1,52 @@
 Imports Dialogs
 
 ''' <summary>
-''' The activation wizard under Xvfb, going on with Next as the user would. The licence-server
-''' stand-in, which refuses every code, listens on the endpoint's port: one test at a time with
-''' LicensingTests.
+''' The activation wizard under Xvfb, going on with Next as the user would, against the
+''' licence-server stand-in (LicensingTests), which refuses every code.
 ''' </summary>
-<Collection("Licence server")>
 Public Class ActivationFormTests
-    Implements IDisposable
-
-    Private ReadOnly form As New ActivationForm()
-
-    Public Sub New()
-        form.Show()
-        form.WizardControl1.NextPage()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        form.Dispose()
-    End Sub
-
     <Fact>
     Public Sub EmptyCodeIsRefusedWithAMessageAndThePageStays()
-        Dim messages = 0
-        Using closer As New Timer With {.Interval = 100, .Enabled = True}
-            AddHandler closer.Tick, Sub()
-                                        For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList()
-                                            messages += 1
-                                            box.Close()
-                                        Next
-                                    End Sub
+        Using form As New ActivationForm()
+            form.Show()
             form.WizardControl1.NextPage()
+            Dim messages = 0
+            Using closer As New Timer With {.Interval = 100, .Enabled = True}
+                AddHandler closer.Tick, Sub()
+                                            For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList()
+                                                messages += 1
+                                                box.Close()
+                                            Next
+                                        End Sub
+                form.WizardControl1.NextPage()
+            End Using
+            Assert.Equal(1, messages)
+            Assert.Same(form.WizardPage1, form.WizardControl1.SelectedPage)
         End Using
-        Assert.Equal(1, messages)
-        Assert.Same(form.WizardPage1, form.WizardControl1.SelectedPage)
     End Sub
 
+    ''' <summary>
+    ''' The window offers its wizard to a demo copy when shown; the server's refusal is shown and
+    ''' after Finish the window is still a demo.
+    ''' </summary>
     <Fact>
     Public Sub MadeUpCodeIsRefusedByTheServerAndTheCopyStaysDemo()
-        form.TextBoxActivationCode.Text = "MADE-UP-CODE"
-        Using LicensingTests.StartServer()
-            form.WizardControl1.NextPage()
+        Dim result As String = Nothing
+        Using window As New RoofCalculatorForm(), server = LicensingTests.StartServer(), driver As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler driver.Tick, Sub()
+                                        Dim wizard = Application.OpenForms.OfType(Of ActivationForm)().FirstOrDefault()
+                                        If wizard Is Nothing Then Return
+                                        driver.Stop()
+                                        wizard.WizardControl1.NextPage()
+                                        wizard.TextBoxActivationCode.Text = "MADE-UP-CODE"
+                                        wizard.WizardControl1.NextPage()
+                                        result = wizard.TextBox3.Text
+                                        wizard.WizardControl1.NextPage()
+                                    End Sub
+            window.Show()
+            Assert.Contains("invalid activation", result)
+            Assert.EndsWith("Demo", window.Text)
+            Assert.Equal("", Global.My.MySettings.Default.License)
         End Using
-        Assert.Same(form.WizardPage3, form.WizardControl1.SelectedPage)
-        Assert.Contains("invalid activation", form.TextBox3.Text)
-        Assert.Equal("", Global.My.MySettings.Default.License)
     End Sub
 End Class

@@ -2,7 +2,6 @@
 ''' The licence check (LicenseValidator) and the activation layer (LicenseActivator) against the
 ''' licence-server stand-in, which the tests start on the port of their endpoint (App.config).
 ''' </summary>
-<Collection("Licence server")>
 Public Class LicensingTests
     <Fact>
     Public Sub MadeUpLicenceIsRefused()

@@ -14,7 +14,11 @@ Public Class RoofCalculatorFormTests
     Private ReadOnly folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
 
     Public Sub New()
-        form.Show()
+        ' Shown, a demo copy offers the activation wizard: Cancel it as the user would.
+        Using closer As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler closer.Tick, Sub() Application.OpenForms.OfType(Of ActivationForm)().FirstOrDefault()?.Close()
+            form.Show()
+        End Using
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
