@@ -36,7 +36,7 @@ Public Class LicensingTests
         Return New SYVEZA.LicenseActivator(SYVEZA.HardwareInfo.GenerateUID())
     End Function
 
-    Private Shared Function StartServer() As IDisposable
+    Friend Shared Function StartServer() As IDisposable
         Using client As New SYVEZA.ActivationService.ActivationServiceSoapClient()
             Return New LicenseServer.Server(client.Endpoint.Address.Uri.Port)
         End Using
