@@ -1,5 +1,3 @@
-Imports Dialogs
-
 ''' <summary>
 ''' The activation wizard under Xvfb, going on with Next as the user would, against the
 ''' licence-server stand-in (LicensingTests), which refuses every code.

@@ -1,5 +1,3 @@
-Imports SYVEZA
-
 ''' <summary>
 ''' Recording a drawing with FtInDraw (extents and bounds; Mono cannot play it back, see DESIGN.md)
 ''' and the line maths in LinearMath that the drawings rest on.

@@ -1,5 +1,3 @@
-Imports SYVEZA
-
 Public Class DxfAndComboTests
 
     ''' <summary>Saves the drawing and returns the DXF file's (group code, value) pairs.</summary>

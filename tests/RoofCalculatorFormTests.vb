@@ -1,7 +1,3 @@
-Imports System.Reflection
-Imports Dialogs
-Imports Roof_Library
-
 ''' <summary>
 ''' The main window's jobs, through the real form under Xvfb: its handlers are called with a sender
 ''' and EventArgs as the controls would call them; the dialogs are passed by calling the routines

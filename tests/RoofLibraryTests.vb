@@ -1,5 +1,3 @@
-Imports Roof_Library
-
 ''' <summary>
 ''' Roof_Library part 1: the gable, shed, saltbox and gambrel roofs against hand calculations
 ''' (t = 6/12 gives k = √1.25 = 1.118034), and the rules they rest on.
