@@ -26,7 +26,7 @@ Public Class HipRafter
     ''' </summary>
     <XmlIgnore()> Public Property RidgeReduction As Single
     ''' <summary>
-    ''' The cheek cuts at the top, in degrees from square on the top edge: against the ridge (or
+    ''' The cheek cuts at the top, in degrees on the top edge from its length: against the ridge (or
     ''' ledger, or the other hips) and against the hip end.
     ''' </summary>
     <XmlIgnore()> Public Property SideCutAngle As Single
@@ -62,11 +62,12 @@ Public Class HipRafter
     End Sub
 
     ''' <summary>
-    ''' The angle, in degrees from square on the top edge of a member of slope t, of a cut whose
-    ''' plan line makes planAngle (radians) with the member's square.
+    ''' The angle, in degrees on the top edge from the length of a member of slope t, of a cut
+    ''' whose plan line makes planAngle (radians) with the member's square: the side cut of the
+    ''' framing square tables.
     ''' </summary>
     Friend Shared Function SideCut(planAngle As Double, t As Single) As Single
-        Return CSng(Math.Atan(Math.Tan(planAngle) / Math.Sqrt(1 + t * t)) * 180 / Math.PI)
+        Return CSng(Math.Atan(1 / (Math.Tan(planAngle) * Math.Sqrt(1 + t * t))) * 180 / Math.PI)
     End Function
 
     Protected Overrides Function TextLines(g As SYVEZA.IFtInDraw) As List(Of String)

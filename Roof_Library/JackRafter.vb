@@ -20,7 +20,7 @@ Public MustInherit Class JackRafter
     <XmlIgnore()> Public Property Spacing As Single
     <XmlIgnore()> Public Property FromLastCommon As Boolean
     ''' <summary>
-    ''' The cut against the hip or valley, in degrees from square on the top edge.
+    ''' The cut against the hip or valley, in degrees on the top edge from its length.
     ''' </summary>
     <XmlIgnore()> Public Property SideCutAngle As Single
 

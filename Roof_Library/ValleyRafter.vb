@@ -13,7 +13,7 @@ Public Class ValleyRafter
     ''' </summary>
     <XmlIgnore()> Public Property RidgeReduction As Single
     ''' <summary>
-    ''' The cheek cut at the top, in degrees from square on the top edge.
+    ''' The cheek cut at the top, in degrees on the top edge from its length.
     ''' </summary>
     <XmlIgnore()> Public Property SideCutAngle As Single
 

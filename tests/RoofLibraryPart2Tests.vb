@@ -65,7 +65,9 @@ Public Class RoofLibraryPart2Tests
 
     ''' <summary>
     ''' 6/12 main, 12/12 end: the ridge ends Re = 144·6/12 = 72 from the end wall, the hip runs
-    ''' √(144² + 72²) = 161.0 in plan at a slope of 72/161.0, the end overhang is 6.
+    ''' √(144² + 72²) = 161.0 in plan at a slope of 72/161.0, the end overhang is 6. The hip meets
+    ''' the ridge at atan(144/72) in plan: side cut atan(2/1.0954) = 61.29°; the main jacks meet
+    ''' the hip at atan(72/144): atan(0.5/1.118) = 24.09°.
     ''' </summary>
     <Fact>
     Public Sub UnequalHipEndSlope()
@@ -80,6 +82,8 @@ Public Class RoofLibraryPart2Tests
         Assert.Equal({56.0F, 40, 24, 8}, roof.HipJackRafterMain.Positions)
         Assert.Equal(14.323F, roof.HipJackRafterMain.Runs.Last(), 2)
         Assert.Equal(7.1615F, roof.HipJackRafterHipEnd.Runs.Last(), 2)
+        Assert.Equal(61.29F, roof.HipRafter.SideCutAngle, 2)
+        Assert.Equal(24.09F, roof.HipJackRafterMain.SideCutAngle, 2)
     End Sub
 
     ''' <summary>
