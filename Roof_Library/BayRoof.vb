@@ -50,11 +50,7 @@ Public Class BayRoof
         End If
         Dim f = CSng(1 / Math.Cos(a))
 
-        CommonRafter.Name = "Common Rafter"
-        CommonRafter.RidgeReduction = Ledger.Thickness
-        CalculateRafter(CommonRafter, Slope, p - Ledger.Thickness, Overhang, FasciaType, HeelLocked, Heel, Seat, KneeWall, KneewallSetback)
-        Heel = CommonRafter.Heel
-        Seat = CommonRafter.Seat
+        CalculateCommon("Common Rafter", p, Ledger.Thickness)
         RidgeHeight = Heel + p * t
 
         With BayHipRafter

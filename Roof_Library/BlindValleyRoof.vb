@@ -47,11 +47,7 @@ Public Class BlindValleyRoof
         Dim yr = half * t / tu
         Dim ridge = RidgeBoard.Thickness / 2
 
-        CommonRafter.Name = "Common Rafter"
-        CommonRafter.RidgeReduction = ridge
-        CalculateRafter(CommonRafter, Slope, half - ridge, Overhang, FasciaType, HeelLocked, Heel, Seat, KneeWall, KneewallSetback)
-        Heel = CommonRafter.Heel
-        Seat = CommonRafter.Seat
+        CalculateCommon("Common Rafter", half, ridge)
         RidgeHeight = Heel + half * t
 
         With BlindValleyRidge

@@ -19,11 +19,7 @@ Public Class GableRoof
     Public Overrides Sub Calculate()
         CheckInput("width", Width)
         CheckInput("slope", Slope.Tangent)
-        CommonRafter.Name = "Common Rafter"
-        CommonRafter.RidgeReduction = RidgeBoard.Thickness / 2
-        CalculateRafter(CommonRafter, Slope, Width / 2 - RidgeBoard.Thickness / 2, Overhang, FasciaType, HeelLocked, Heel, Seat, KneeWall, KneewallSetback)
-        Heel = CommonRafter.Heel
-        Seat = CommonRafter.Seat
+        CalculateCommon("Common Rafter", Width / 2, RidgeBoard.Thickness / 2)
         RidgeHeight = Heel + Width / 2 * Slope.Tangent
         Members.Clear()
         Members.Add(CommonRafter)

@@ -61,11 +61,7 @@ Public Class HipRoof
         Dim endOverhang = Overhang * t1 / t2
         HipEndRun = re
 
-        CommonRafter.Name = "Common Rafter"
-        CommonRafter.RidgeReduction = ridge
-        CalculateRafter(CommonRafter, Slope, half - ridge, Overhang, FasciaType, HeelLocked, Heel, Seat, KneeWall, KneewallSetback)
-        Heel = CommonRafter.Heel
-        Seat = CommonRafter.Seat
+        CalculateCommon("Common Rafter", half, ridge)
         RidgeHeight = Heel + half * t1
 
         HipEndCommonRafter.Name = "Hip-End Common"
@@ -91,20 +87,6 @@ Public Class HipRoof
         Members.Add(HipRafter)
         If HipJackRafterMain.Runs.Count > 0 Then Members.Add(HipJackRafterMain)
         If HipJackRafterHipEnd.Runs.Count > 0 Then Members.Add(HipJackRafterHipEnd)
-    End Sub
-
-    ''' <summary>
-    ''' Sets a side's jacks up like its commons: common lumber, slope, overhang, tail and heel.
-    ''' </summary>
-    Private Sub SetJacks(jacks As JackRafter, name As String, slope As Slope, overhangRun As Single, sideCut As Single)
-        jacks.Name = name
-        jacks.Lumber = CommonRafter.Lumber
-        jacks.Slope = slope
-        jacks.OverhangRun = overhangRun
-        jacks.TailCut = FasciaType
-        jacks.HeelLocked = True
-        jacks.Heel = Heel
-        jacks.SideCutAngle = sideCut
     End Sub
 
     Protected Overrides Sub ScaleLengths(factor As Single)

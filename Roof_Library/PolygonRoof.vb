@@ -52,11 +52,7 @@ Public Class PolygonRoof
         Dim f = CSng(1 / Math.Cos(a))
         SideLength = CSng(2 * r * Math.Tan(a))
 
-        CommonRafter.Name = "Common Rafter"
-        CommonRafter.RidgeReduction = 0
-        CalculateRafter(CommonRafter, Slope, r, Overhang, FasciaType, HeelLocked, Heel, Seat, KneeWall, KneewallSetback)
-        Heel = CommonRafter.Heel
-        Seat = CommonRafter.Seat
+        CalculateCommon("Common Rafter", r, 0)
         RidgeHeight = Heel + r * t
 
         With PolygonHipRafter
@@ -66,17 +62,8 @@ Public Class PolygonRoof
         End With
 
         Dim cheek = CSng(PolygonHipRafter.Lumber.Thickness / 2 / Math.Sin(a))
-        With PolygonJackRafter
-            .Name = "Jack Rafters"
-            .Lumber = CommonRafter.Lumber
-            .Slope = Slope
-            .OverhangRun = Overhang
-            .TailCut = FasciaType
-            .HeelLocked = True
-            .Heel = Heel
-            .SideCutAngle = HipRafter.SideCut(Math.PI / 2 - a, t)
-            .Layout(Spacing, SideLength / 2, LastCommon, OCFromRidge, IncludeOverhang, Function(p) CSng(p / Math.Tan(a)) - cheek)
-        End With
+        SetJacks(PolygonJackRafter, "Jack Rafters", Slope, Overhang, HipRafter.SideCut(Math.PI / 2 - a, t))
+        PolygonJackRafter.Layout(Spacing, SideLength / 2, LastCommon, OCFromRidge, IncludeOverhang, Function(p) CSng(p / Math.Tan(a)) - cheek)
 
         Members.Clear()
         Members.Add(CommonRafter)

@@ -129,6 +129,33 @@ Public MustInherit Class RoofBase
     End Sub
 
     ''' <summary>
+    ''' Names the common rafter and calculates it from the roof's inputs over run less reduction,
+    ''' the level distance taken off at its top (half the ridge, or the ledger); writes the heel or
+    ''' seat that follows back to the roof.
+    ''' </summary>
+    Protected Sub CalculateCommon(name As String, run As Single, reduction As Single)
+        CommonRafter.Name = name
+        CommonRafter.RidgeReduction = reduction
+        CalculateRafter(CommonRafter, Slope, run - reduction, Overhang, FasciaType, HeelLocked, Heel, Seat, KneeWall, KneewallSetback)
+        Heel = CommonRafter.Heel
+        Seat = CommonRafter.Seat
+    End Sub
+
+    ''' <summary>
+    ''' Sets a side's jacks up like its commons: common lumber, slope, overhang, tail and heel.
+    ''' </summary>
+    Protected Sub SetJacks(jacks As JackRafter, name As String, slope As Slope, overhangRun As Single, sideCut As Single)
+        jacks.Name = name
+        jacks.Lumber = CommonRafter.Lumber
+        jacks.Slope = slope
+        jacks.OverhangRun = overhangRun
+        jacks.TailCut = FasciaType
+        jacks.HeelLocked = True
+        jacks.Heel = Heel
+        jacks.SideCutAngle = sideCut
+    End Sub
+
+    ''' <summary>
     ''' Draws a board's end (a rectangle) by its top left corner.
     ''' </summary>
     Protected Shared Sub DrawBoard(g As SYVEZA.IFtInDraw, topLeft As PointF, width As Single, height As Single)

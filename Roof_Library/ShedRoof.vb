@@ -19,11 +19,7 @@ Public Class ShedRoof
     Public Overrides Sub Calculate()
         CheckInput("width", Width)
         CheckInput("slope", Slope.Tangent)
-        CommonRafter.Name = "Common Rafter"
-        CommonRafter.RidgeReduction = Ledger.Thickness
-        CalculateRafter(CommonRafter, Slope, Width - Ledger.Thickness, Overhang, FasciaType, HeelLocked, Heel, Seat, KneeWall, KneewallSetback)
-        Heel = CommonRafter.Heel
-        Seat = CommonRafter.Seat
+        CalculateCommon("Common Rafter", Width, Ledger.Thickness)
         LedgerBoard.Lumber = Ledger
         LedgerBoard.Rafter = CommonRafter
         LedgerBoard.Calculate()

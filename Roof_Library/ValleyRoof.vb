@@ -62,11 +62,7 @@ Public Class ValleyRoof
         Dim f = CSng(Math.Sqrt(1 + r * r)) / r
         Dim valleySlope = New Slope(Slope.Rise, Slope.Run * f) With {.Mode = Slope.Mode}
 
-        CommonRafter.Name = "Major Common"
-        CommonRafter.RidgeReduction = ridge
-        CalculateRafter(CommonRafter, Slope, half - ridge, Overhang, FasciaType, HeelLocked, Heel, Seat, KneeWall, KneewallSetback)
-        Heel = CommonRafter.Heel
-        Seat = CommonRafter.Seat
+        CalculateCommon("Major Common", half, ridge)
         RidgeHeight = Heel + half * t1
         MinorRidgeHeight = Heel + minorHalf * t2
         CommonRafterMinor.Name = "Minor Common"
@@ -92,9 +88,9 @@ Public Class ValleyRoof
 
         Dim cheek = thickness / 2 * CSng(Math.Sqrt(t1 * t1 + t2 * t2))
         If ValleyJackRafter.Minor Is Nothing Then ValleyJackRafter.Minor = New ValleyJackRafter()
-        SetJacks(ValleyJackRafter, "Valley Jacks, Main Roof", Slope, HipRafter.SideCut(Math.Atan(r), t1))
+        SetJacks(ValleyJackRafter, "Valley Jacks, Main Roof", Slope, 0, HipRafter.SideCut(Math.Atan(r), t1))
         ValleyJackRafter.Layout(Spacing, half / r, LastCommon, OCFromIntersect, IncludeOverhang, Function(x) half - x * r - ridge - cheek / t1)
-        SetJacks(ValleyJackRafter.Minor, "Valley Jacks, Minor Roof", minorSlope, HipRafter.SideCut(Math.Atan(1 / r), t2))
+        SetJacks(ValleyJackRafter.Minor, "Valley Jacks, Minor Roof", minorSlope, 0, HipRafter.SideCut(Math.Atan(1 / r), t2))
         ValleyJackRafter.Minor.Layout(Spacing, minorHalf * r, LastCommonMinor, OCFromIntersect, IncludeOverhang, Function(y) minorHalf - y / r - ridge - cheek / t2)
 
         Members.Clear()
@@ -117,13 +113,6 @@ Public Class ValleyRoof
         valley.HeelLocked = True
         valley.Heel = Heel
         valley.Calculate()
-    End Sub
-
-    Private Sub SetJacks(jacks As JackRafter, name As String, slope As Slope, sideCut As Single)
-        jacks.Name = name
-        jacks.Lumber = CommonRafter.Lumber
-        jacks.Slope = slope
-        jacks.SideCutAngle = sideCut
     End Sub
 
     Protected Overrides Sub ScaleLengths(factor As Single)
