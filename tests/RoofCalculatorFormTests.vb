@@ -79,6 +79,38 @@ Public Class RoofCalculatorFormTests
         Assert.Equal(304.8, form.FtInTextOverhang.Value, 1)
         [Call]("MenuUnitsImperial_Click", form.MenuUnitsImperial, EventArgs.Empty)
         Assert.Equal(288.0, Roof.Width, 2)
+        Assert.Equal("2x8", Roof.CommonRafter.Lumber.Name)
+    End Sub
+
+    <Fact>
+    Public Sub TheWheelStepsALengthBoxButNotTheRoofType()
+        Dim wheel = GetType(Control).GetMethod("OnMouseWheel", BindingFlags.Instance Or BindingFlags.NonPublic)
+        wheel.Invoke(form.FtInTextWidth, {New HandledMouseEventArgs(MouseButtons.None, 0, 0, 0, 120)})
+        Assert.Equal(300.0F, Roof.Width)
+        wheel.Invoke(form.ComboBoxRoofType, {New HandledMouseEventArgs(MouseButtons.None, 0, 0, 0, -120)})
+        Assert.Equal(0, form.ComboBoxRoofType.SelectedIndex)
+    End Sub
+
+    <Fact>
+    Public Sub TheLayoutCheckBoxesShowTheirWholeText()
+        [Call]("Frm1_ToolStripGable_Click", form.ToolStripHip, EventArgs.Empty)
+        For Each name In {"CheckBoxOCFromRidge", "CheckBoxIncludeOverhang"}
+            Dim box = CType(GetType(RoofCalculatorForm).GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form), CheckBox)
+            Assert.True(box.Width > TextRenderer.MeasureText(box.Text, box.Font).Width, name)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub PrintAllWithoutAPrinterTellsSoInTheStatusBar()
+        Using accept As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler accept.Tick, Sub()
+                                        For Each dialog In Application.OpenForms.OfType(Of Form)().Where(Function(f) f IsNot form).ToList()
+                                            dialog.DialogResult = DialogResult.OK
+                                        Next
+                                    End Sub
+            [Call]("Frm1_MenuFilePrintAll", form.MenuFilePrintAll, EventArgs.Empty)
+        End Using
+        Assert.Contains("printer", form.ToolStripStatusLabel1.Text)
     End Sub
 
     <Fact>

@@ -387,6 +387,9 @@ Public Class RoofCalculatorForm
         ToolStripLayout.Items.Insert(index, New ToolStripControlHost(FtInTextLastCommon))
         ToolStripLayout.Items.Insert(ToolStripLayout.Items.IndexOf(LabelLastCommonMinor) + 1, New ToolStripControlHost(FtInTextLastCommonMinor))
         For Each c As CheckBox In {CheckBoxOCFromRidge, CheckBoxOCFromIntersect, CheckBoxIncludeOverhang}
+            ' Sized to its text in the tool strip's font (Mono measures the text only with AutoSize on).
+            c.Font = ToolStripLayout.Font
+            c.AutoSize = True
             c.Size = c.PreferredSize
             ToolStripLayout.Items.Add(New ToolStripControlHost(c))
         Next
@@ -495,11 +498,13 @@ Public Class RoofCalculatorForm
     End Sub
 
     ''' <summary>
-    ''' The wheel does not change the roof type.
+    ''' The wheel does not change the roof type. Mono's combo steps its selection before this
+    ''' handler runs and ignores Handled, so the roof's type is put back.
     ''' </summary>
     Private Sub ComboBoxRoofType_MouseWheel(ByVal sender As Object, ByVal e As MouseEventArgs)
         Dim handled = TryCast(e, HandledMouseEventArgs)
         If handled IsNot Nothing Then handled.Handled = True
+        ComboBoxRoofType.SelectedIndex = Array.IndexOf(RoofTypes, mRoof.GetType())
     End Sub
 
     ''' <summary>
@@ -1052,11 +1057,12 @@ Public Class RoofCalculatorForm
     End Sub
 
     ''' <summary>
-    ''' A board from the thickness and depth boxes, named by the list item they match.
+    ''' A board from the thickness and depth boxes, named by the list item they match (to within
+    ''' what a units round trip leaves, e.g. 1.4999999 for 1.5).
     ''' </summary>
     Private Function ReadLumber(ByVal combo As SYVEZA.FtInComboBox) As Roof_Library.Lumber
         For Each item As SYVEZA.FtInListItem In combo.Items
-            If item.LeftValue = combo.LeftValue AndAlso item.RightValue = combo.RightValue Then Return New Roof_Library.Lumber(item.Text, item.LeftValue, item.RightValue)
+            If Math.Abs(item.LeftValue - combo.LeftValue) < 0.001 AndAlso Math.Abs(item.RightValue - combo.RightValue) < 0.001 Then Return New Roof_Library.Lumber(item.Text, item.LeftValue, item.RightValue)
         Next
         Return New Roof_Library.Lumber(combo.LeftValue.ToString("0.##") & "x" & combo.RightValue.ToString("0.##"), combo.LeftValue, combo.RightValue)
     End Function
@@ -1203,6 +1209,7 @@ Public Class RoofCalculatorForm
         For Each combo In {FtInComboCommon, FtInComboHipVal, FtInComboRidge, FtInComboLedger, FtInComboFascia, FtInComboAltFascia}
             combo.BaseUnits = If(metric, SYVEZA.FtInConverter.BaseUnit.MillimeterBase, SYVEZA.FtInConverter.BaseUnit.InchBase)
             combo.DisplayUnits = If(metric, SYVEZA.FtInConverter.FtInUnits.Millimeters, SYVEZA.FtInConverter.FtInUnits.FractionalInches)
+            combo.DecimalPlaces = If(metric, 0, 4)
             combo.Items.Clear()
             For i = 0 To names.Length - 1
                 combo.Items.Add(New SYVEZA.FtInListItem(names(i), If(metric, If(i < 5, 19, 38), If(i < 5, 0.75F, 1.5F)), depths(i Mod 5)))
@@ -1309,7 +1316,7 @@ Public Class RoofCalculatorForm
 
     Private Sub Frm1_MenuFilePrint_Click(ByVal sender As Object, ByVal e As EventArgs)
         mPrintAll = False
-        If ShowPrintDialog(printerSetup) = DialogResult.OK Then pd.Print()
+        If ShowPrintDialog(printerSetup) = DialogResult.OK Then PrintPages()
     End Sub
 
     Private Sub ToolStripPrint_Click(ByVal sender As Object, ByVal e As EventArgs)
@@ -1318,7 +1325,7 @@ Public Class RoofCalculatorForm
 
     Private Sub Frm1_MenuFilePrintAll(ByVal sender As Object, ByVal e As EventArgs)
         mPrintAll = True
-        If ShowPrintDialog(printerSetup) = DialogResult.OK Then pd.Print()
+        If ShowPrintDialog(printerSetup) = DialogResult.OK Then PrintPages()
     End Sub
 
     Private Sub MenuFilePrintAllBlack_Click(ByVal sender As Object, ByVal e As EventArgs)
@@ -1346,6 +1353,17 @@ Public Class RoofCalculatorForm
             Return DialogResult.Cancel
         End Try
     End Function
+
+    ''' <summary>
+    ''' Prints pd; a missing printer goes to the status bar.
+    ''' </summary>
+    Private Sub PrintPages()
+        Try
+            pd.Print()
+        Catch ex As Printing.InvalidPrinterException
+            ToolStripStatusLabel1.Text = ex.Message
+        End Try
+    End Sub
 
     ''' <summary>
     ''' Every page is landscape with the default margin on each side.
