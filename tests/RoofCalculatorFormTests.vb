@@ -138,10 +138,12 @@ Public Class RoofCalculatorFormTests
     <Fact>
     Public Sub DxfExportWritesTheVisibleTabsDrawing()
         form.TabControl1.SelectedIndex = 1
+        form.MenuProjectTitleTextBox1.Text = "Smith Garage"
         Dim file = Path.Combine(folder, "rafter.dxf")
         form.ExportDxf(file, 48)
         Dim dxf = IO.File.ReadAllText(file)
         Assert.Contains("Common Rafter", dxf)
+        Assert.Contains("Smith Garage", dxf)
         Assert.Contains("LINE", dxf)
     End Sub
 

@@ -1142,6 +1142,8 @@ Public Class RoofCalculatorForm
         g.ProjectTitle = MenuProjectTitleTextBox1.Text
         g.NewDrawing()
         If tab = 0 Then mRoof.DrawDesign(g) Else mRoof.Members(tab - 1).Draw(g)
+        ' The project title stands above the drawing, in the text size the drawing chose.
+        If g.ProjectTitle <> "" Then g.DrawText(g.ProjectTitle, g.MinX.Value, g.MaxY.Value + 2 * g.TextSettings.FontSize)
     End Sub
 
     ''' <summary>
