@@ -1338,18 +1338,9 @@ Public Class RoofCalculatorForm
     ''' <summary>
     ''' Shows a print dialog; a missing printer goes to the status bar.
     ''' </summary>
-    Private Function ShowPrintDialog(ByVal dialog As CommonDialog) As DialogResult
+    Private Function ShowPrintDialog(ByVal dialog As Object) As DialogResult
         Try
-            Return dialog.ShowDialog(Me)
-        Catch ex As Exception When TypeOf ex Is Printing.InvalidPrinterException OrElse TypeOf ex Is NotImplementedException
-            ToolStripStatusLabel1.Text = ex.Message
-            Return DialogResult.Cancel
-        End Try
-    End Function
-
-    Private Function ShowPrintDialog(ByVal dialog As Form) As DialogResult
-        Try
-            Return dialog.ShowDialog(Me)
+            Return If(TypeOf dialog Is Form, DirectCast(dialog, Form).ShowDialog(Me), DirectCast(dialog, CommonDialog).ShowDialog(Me))
         Catch ex As Exception When TypeOf ex Is Printing.InvalidPrinterException OrElse TypeOf ex Is NotImplementedException
             ToolStripStatusLabel1.Text = ex.Message
             Return DialogResult.Cancel
