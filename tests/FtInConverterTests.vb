@@ -29,6 +29,7 @@ Public Class FtInConverterTests
     <InlineData("6-1/2", 6.5F)>
     <InlineData("3/8", 0.375F)>
     <InlineData("7.25", 7.25F)>
+    <InlineData("1 200 MM", 1200.0F)>
     <InlineData("-1 Feet-2 1/4 Inches", -14.25F)>
     <InlineData("abc", 0.0F)>
     <InlineData("", 0.0F)>

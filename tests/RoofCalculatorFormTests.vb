@@ -19,6 +19,7 @@ Public Class RoofCalculatorFormTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         form.Dispose()
+        Dialogs.SettingsModule.Settings.Units = GraphicsUnit.Inch
         Directory.Delete(folder, True)
     End Sub
 
@@ -59,6 +60,36 @@ Public Class RoofCalculatorFormTests
         Assert.IsType(type, Roof)
         Assert.Equal(members, Roof.Members.Count)
         Assert.Equal({"Design"}.Concat(Roof.Members.Select(Function(m) m.Name)), form.TabControl1.TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
+    End Sub
+
+    <Theory>
+    <InlineData("ToolStripShed")>
+    <InlineData("ToolStripSaltbox")>
+    <InlineData("ToolStripHip")>
+    <InlineData("ToolStripBay")>
+    Public Sub ARoofTypePickedInMetricHasTheFiguresOfTheImperialOneConverted(button As String)
+        Dim pick = Sub() [Call]("Frm1_ToolStripGable_Click", GetType(RoofCalculatorForm).GetProperty(button, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form), EventArgs.Empty)
+        ' Jacks stand at the spacings of each unit's list (16 in, 400 mm): the other members compare.
+        Dim lengths = Function() Roof.Members.Where(Function(m) Not TypeOf m Is JackRafter).Select(Function(m) m.TotalLength).ToList()
+        pick()
+        Dim inches = lengths()
+        [Call]("MenuUnitsMetric_Click", form.MenuUnitsMetric, EventArgs.Empty)
+        [Call]("Frm1_ToolStripGable_Click", form.ToolStripGable, EventArgs.Empty)
+        pick()
+        Dim millimetres = lengths()
+        Assert.Equal(inches.Count, millimetres.Count)
+        For i = 0 To inches.Count - 1
+            Assert.InRange(millimetres(i), inches(i) * 25.4 - 1, inches(i) * 25.4 + 1)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ARoofWithoutTheSelectedMemberTabShowsItsDesign()
+        [Call]("Frm1_ToolStripGable_Click", form.ToolStripHip, EventArgs.Empty)
+        form.TabControl1.SelectedIndex = 5
+        [Call]("Frm1_ToolStripGable_Click", form.ToolStripGable, EventArgs.Empty)
+        Assert.Same(form.TabDesign, form.TabControl1.SelectedTab)
+        Assert.Equal(2, form.TabControl1.TabPages.Count)
     End Sub
 
     <Fact>

@@ -10,10 +10,12 @@ Public Class AppTabControl
     Private ReadOnly mPages As New List(Of TabPage)
 
     ''' <summary>
-    ''' Shows the first count pages and takes the others out of TabPages (kept, not disposed).
+    ''' Shows the first count pages and takes the others out of TabPages (kept, not disposed). A
+    ''' selected page that goes hands the selection to the first page beforehand.
     ''' </summary>
     Public Sub ShowPages(ByVal count As Integer)
         If mPages.Count = 0 Then mPages.AddRange(TabPages.Cast(Of TabPage)())
+        If SelectedIndex >= count Then SelectedIndex = 0
         SuspendLayout()
         For i = 0 To mPages.Count - 1
             If i >= count Then

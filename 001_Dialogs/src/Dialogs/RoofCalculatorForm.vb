@@ -169,6 +169,13 @@ Public Class RoofCalculatorForm
         ' SelectedIndex from code changes the roof type without running this handler.
         AddHandler ComboBoxRoofType.MouseWheel, AddressOf ComboBoxRoofType_MouseWheel
         AddHandler ComboBoxRoofType.SelectionChangeCommitted, AddressOf ComboBoxRoofType_SelectionChangeCommitted
+        AddHandler ComboBoxRoofType.KeyUp, AddressOf ComboBoxRoofType_SelectionChangeCommitted
+        AddHandler ComboBoxRoofType.DropDownClosed, AddressOf ComboBoxRoofType_SelectionChangeCommitted
+        AddHandler CheckBoxAltWidth.CheckedChanged, AddressOf CheckBoxAltWidth_CheckedChanged
+        AddHandler CheckBoxAltSlope.CheckedChanged, AddressOf CheckBoxAltSlope_CheckedChanged
+        AddHandler CheckBoxSlope.CheckedChanged, AddressOf CheckBoxSlope_CheckedChanged
+        AddHandler CheckBoxUpperHeight.CheckedChanged, AddressOf CheckBoxUpperHeight_CheckedChanged
+        AddHandler CheckBoxLowerHeight.CheckedChanged, AddressOf CheckBoxLowerHeight_CheckedChanged
         AddHandler CheckBoxHeel.CheckedChanged, AddressOf CheckBoxHeel_CheckedChanged
         AddHandler FtInTextOverhang.Leave, AddressOf FtInText_Leave
         ' Both overhang boxes share one wheel handler. The kneewall and height boxes share a
@@ -493,8 +500,12 @@ Public Class RoofCalculatorForm
         SwitchRoof(Array.IndexOf(buttons, sender))
     End Sub
 
+    ''' <summary>
+    ''' A roof type chosen in the combo. Mono raises SelectionChangeCommitted only for a pick with
+    ''' the mouse, so a choice made with the keys is taken when the key comes up or the list closes.
+    ''' </summary>
     Private Sub ComboBoxRoofType_SelectionChangeCommitted(ByVal sender As Object, ByVal e As EventArgs)
-        SwitchRoof(ComboBoxRoofType.SelectedIndex)
+        If ComboBoxRoofType.SelectedIndex <> Array.IndexOf(RoofTypes, mRoof.GetType()) Then SwitchRoof(ComboBoxRoofType.SelectedIndex)
     End Sub
 
     ''' <summary>
@@ -508,12 +519,13 @@ Public Class RoofCalculatorForm
     End Sub
 
     ''' <summary>
-    ''' Starts a roof of the given type with that type's defaults and the inputs all roofs share,
-    ''' shows its inputs, calculates and draws it.
+    ''' Starts a roof of the given type with that type's defaults in the window's units and the
+    ''' inputs all roofs share, shows its inputs, calculates and draws it.
     ''' </summary>
     Private Sub SwitchRoof(ByVal index As Integer)
         If index < 0 Then Exit Sub
         Dim roof = CType(Activator.CreateInstance(RoofTypes(index)), Roof_Library.RoofBase)
+        roof.ConvertUnits(If(MenuUnitsMetric.Checked, Roof_Library.RoofBase.Unit.Metric, Roof_Library.RoofBase.Unit.Imperial))
         Try
             ReadBaseInputs(roof)
         Catch ex As ArgumentException
@@ -620,6 +632,37 @@ Public Class RoofCalculatorForm
 
     Private Sub CheckBoxRearKneewall_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
         FtInTextRearKneewall.Enabled = CheckBoxRearKneewall.Checked
+        CalculateRoof()
+    End Sub
+
+    ''' <summary>
+    ''' Saltbox rear span and rear slope: one is given, the other follows from it. For the other
+    ''' roofs the alternate slope box stands alone.
+    ''' </summary>
+    Private Sub CheckBoxAltWidth_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CheckBoxAltSlope.Checked = Not CheckBoxAltWidth.Checked
+        CalculateRoof()
+    End Sub
+
+    Private Sub CheckBoxAltSlope_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If ComboBoxRoofType.SelectedIndex = 2 Then CheckBoxAltWidth.Checked = Not CheckBoxAltSlope.Checked
+        CalculateRoof()
+    End Sub
+
+    Private Sub CheckBoxSlope_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CalculateRoof()
+    End Sub
+
+    ''' <summary>
+    ''' Gambrel upper and lower height: one is given, the other follows from it.
+    ''' </summary>
+    Private Sub CheckBoxUpperHeight_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CheckBoxLowerHeight.Checked = Not CheckBoxUpperHeight.Checked
+        CalculateRoof()
+    End Sub
+
+    Private Sub CheckBoxLowerHeight_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        CheckBoxUpperHeight.Checked = Not CheckBoxLowerHeight.Checked
         CalculateRoof()
     End Sub
 
@@ -956,7 +999,6 @@ Public Class RoofCalculatorForm
                 CheckBoxLowerHeight.Checked = .LowerHeightLocked
                 CheckBoxUpperHeight.Checked = Not .LowerHeightLocked
                 FillLumber(.Purlin, FtInComboLedger)
-                FillLumber(.LowerRafter.Lumber, FtInComboCommon)
             End With
         End If
     End Sub
@@ -1008,7 +1050,7 @@ Public Class RoofCalculatorForm
                 SetAltLabels("", "Lower Slope", "", "", "")
                 LabelLedger.Text = "Purlin"
             Case 8 ' Bay
-                used = {LabelBayAngle, LabelAltWidth, LabelSpacing1, LabelHipVal, LabelLedger}
+                used = {LabelBayAngle, LabelAltWidth, LabelHipVal, LabelLedger}
                 SetAltLabels("Projection", "", "", "Hip", "")
                 LabelWidth.Text = "Front Wall"
         End Select
@@ -1019,8 +1061,8 @@ Public Class RoofCalculatorForm
         CheckBoxSlope.Visible = ComboBoxRoofType.SelectedIndex = 7
         CheckBoxAltSlope.Visible = used.Contains(LabelAltSlope) AndAlso ComboBoxRoofType.SelectedIndex <> 5
 
-        ' The jack layout: from the ridge for hip, polygon and bay, from the intersect for the valleys.
-        Dim fromRidge = {3, 6, 8}.Contains(ComboBoxRoofType.SelectedIndex)
+        ' The jack layout: from the ridge for hip and polygon, from the intersect for the valleys.
+        Dim fromRidge = {3, 6}.Contains(ComboBoxRoofType.SelectedIndex)
         Dim fromIntersect = {4, 5}.Contains(ComboBoxRoofType.SelectedIndex)
         ToolStripLayout.Visible = fromRidge OrElse fromIntersect
         For Each host In ToolStripLayout.Items.OfType(Of ToolStripControlHost)()
@@ -1050,19 +1092,24 @@ Public Class RoofCalculatorForm
         Return New Roof_Library.Slope() With {.Mode = Roof_Library.Slope.SlopeMode.Degrees, .Degrees = angle}
     End Function
 
+    ''' <summary>
+    ''' The rise goes into its box as the box shows it (to 1/16), so a slope read back, as the next
+    ''' roof type reads it, is the one shown.
+    ''' </summary>
     Private Sub FillSlope(ByVal slope As Roof_Library.Slope, ByVal riseRun As SYVEZA.FtInComboBox, ByVal degrees As ComboBox)
-        riseRun.LeftValue = slope.Rise
+        riseRun.LeftValue = CSng(Math.Round(slope.Rise * 16) / 16)
         riseRun.RightValue = slope.Run
         degrees.Text = slope.Degrees.ToString("0.##")
     End Sub
 
     ''' <summary>
-    ''' A board from the thickness and depth boxes, named by the list item they match (to within
-    ''' what a units round trip leaves, e.g. 1.4999999 for 1.5).
+    ''' A board from the thickness and depth boxes, named by the list item they match to within what
+    ''' the boxes show (a whole millimetre, or 1/16 inch): a 2x8 converted to 38.1x184.15 is 38x184.
     ''' </summary>
     Private Function ReadLumber(ByVal combo As SYVEZA.FtInComboBox) As Roof_Library.Lumber
+        Dim near = If(MenuUnitsMetric.Checked, 0.5F, 1 / 32.0F)
         For Each item As SYVEZA.FtInListItem In combo.Items
-            If Math.Abs(item.LeftValue - combo.LeftValue) < 0.001 AndAlso Math.Abs(item.RightValue - combo.RightValue) < 0.001 Then Return New Roof_Library.Lumber(item.Text, item.LeftValue, item.RightValue)
+            If Math.Abs(item.LeftValue - combo.LeftValue) < near AndAlso Math.Abs(item.RightValue - combo.RightValue) < near Then Return New Roof_Library.Lumber(item.Text, item.LeftValue, item.RightValue)
         Next
         Return New Roof_Library.Lumber(combo.LeftValue.ToString("0.##") & "x" & combo.RightValue.ToString("0.##"), combo.LeftValue, combo.RightValue)
     End Function

@@ -464,8 +464,8 @@ Public Class FtInConverter
         Dim dispNum2 As String = String.Empty
         Dim denominator As String = String.Empty
 
-        'Trims any white spaces
-        value = Trim(value)
+        'Trims any white spaces, and the separators that FormatForDisplay puts between groups of three digits ("1 200 MM")
+        value = System.Text.RegularExpressions.Regex.Replace(Trim(value), "(?<=\d) (?=\d{3}([ .]|$))", "")
 
         'Test if number is negative; Update flag negNum if true
         If InStr(value, "-") = 1 Then
