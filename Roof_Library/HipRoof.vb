@@ -71,7 +71,7 @@ Public Class HipRoof
 
         HipRafter.Correction = Correction
         HipRafter.RidgeReduction = ridge * f
-        HipRafter.CalculateHip(New Slope(Slope.Rise, Slope.Run * f) With {.Mode = Slope.Mode}, rh - ridge * f, Overhang * f, FasciaType, Heel, t1 * re / rh)
+        HipRafter.CalculateHip(New Slope(Slope.Rise, Slope.Run * f) With {.Mode = Slope.Mode}, rh - ridge * f, Overhang * f, FasciaType, Heel, t1 * re / rh, t2 * half / rh)
         HipRafter.SideCutAngle = Roof_Library.HipRafter.SideCut(Math.Atan2(re, half), HipRafter.Slope.Tangent)
         HipRafter.SideCutAngleHipEnd = Roof_Library.HipRafter.SideCut(Math.Atan2(half, re), HipRafter.Slope.Tangent)
 

@@ -87,17 +87,25 @@ Public Class RoofLibraryPart2Tests
     End Sub
 
     ''' <summary>
-    ''' Under a 12/12 roof the drop of a 1 1/2 in hip is 0.75/√2 = 0.530 and its backing 30°.
+    ''' Under a 12/12 roof the drop of a 1 1/2 in hip is 0.75/√2 = 0.530 and its backing 30°. With
+    ''' main slope t1 and end slope t2 the edges lie 0.75·t²/√(t1² + t2²) below the centre, t that
+    ''' side's (8/12 and 12/12: 0.277 and 0.624): the drop is the larger; each edge is backed to its
+    ''' own plane, atan(0.832·0.874) = 36.04° and atan(0.370·0.874) = 17.92° for 12/12 and 8/12.
     ''' </summary>
-    <Fact>
-    Public Sub DropLowersTheHipBackingBevelsIt()
-        Dim roof = Hip(288, 12)
+    <Theory>
+    <InlineData(12.0F, 12.0F, 0.5303F, 30.0F, 30.0F)>
+    <InlineData(8.0F, 12.0F, 0.624F, 17.92F, 36.04F)>
+    <InlineData(12.0F, 8.0F, 0.624F, 36.04F, 17.92F)>
+    Public Sub DropLowersTheHipBackingBevelsIt(main As Single, hipEnd As Single, drop As Single, backing As Single, backingHipEnd As Single)
+        Dim roof = Hip(288, main)
+        roof.HipEndSlope = New Slope(hipEnd, 12)
         roof.Calculate()
-        Assert.Equal(0.5303F, roof.HipRafter.Drop, 3)
-        Assert.Equal(roof.Heel - 0.5303F, roof.HipRafter.Heel, 3)
+        Assert.Equal(drop, roof.HipRafter.Drop, 3)
+        Assert.Equal(roof.Heel - drop, roof.HipRafter.Heel, 3)
         roof.Correction = HipRoof.HipCorrection.Backing
         roof.Calculate()
-        Assert.Equal(30, roof.HipRafter.BackingAngle, 2)
+        Assert.Equal(backing, roof.HipRafter.BackingAngle, 2)
+        Assert.Equal(backingHipEnd, roof.HipRafter.BackingAngleHipEnd, 2)
         Assert.Equal(roof.Heel, roof.HipRafter.Heel, 3)
     End Sub
 
