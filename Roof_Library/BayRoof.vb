@@ -123,7 +123,7 @@ Public Class BayRoof
         g.DrawDimensionVertical(New PointF(f2, -p), New PointF(foot, 0), New PointF(eaveFoot + 3 * h, 0))
         g.DrawDimensionVertical(New PointF(-f2, -p - o), New PointF(-f2, -p), New PointF(-eaveFoot - 3 * h, 0))
         g.DrawText("Bay Roof   " & Slope.ToString() & ", bay angle " & BayAngle.ToString("0.##") & "°, top " &
-                   g.FTInConverter.FormatForDisplay(RidgeHeight) & " above the plate", -xb, p / 2 + 3 * h)
+                   g.FTInConverter.FormatForDisplay(RidgeHeight) & " above the plate", -xb, p / 2 + 6 * h)
     End Sub
 
 #End Region

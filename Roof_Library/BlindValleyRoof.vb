@@ -109,7 +109,7 @@ Public Class BlindValleyRoof
             g.DrawLine(-half * (1 - y / yr), y, half * (1 - y / yr), y)
         Next
         g.DrawDimensionHorizontal(New PointF(-half, yw), New PointF(half, yw), New PointF(0, yw - 3 * h))
-        g.DrawDimensionHorizontal(New PointF(half, yw), New PointF(half + o, yw), New PointF(0, yw - 3 * h))
+        g.DrawDimensionHorizontal(New PointF(half, yw), New PointF(half + o, yw), New PointF(0, yw - 6 * h))
         g.DrawDimensionVertical(New PointF(half, 0), New PointF(0, yr), New PointF(half + o + 3 * h, 0))
         g.DrawText("Blind Valley Roof   " & Slope.ToString() & " on a main roof of " & UnderRoofSlope.ToString() & ", ridge " &
                    g.FTInConverter.FormatForDisplay(RidgeHeight) & " above the plate", -Width, yt + 4 * h)

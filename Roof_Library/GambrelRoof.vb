@@ -167,7 +167,7 @@ Public Class GambrelRoof
         g.DrawDimensionHorizontal(breakLeft, ridge, above)
         Dim right As New PointF(Width + Overhang + 3 * h, 0)
         g.DrawDimensionVertical(New PointF(Width, Heel), breakRight, right)
-        g.DrawDimensionVertical(breakRight, ridge, right)
+        g.DrawDimensionVertical(breakRight, ridge, New PointF(right.X + 3 * h, 0))
         g.DrawText("Gambrel Roof   " & Style.ToString() & ", lower " & LowerSlope.ToString() & ", upper " & UpperSlope.ToString(), -Overhang, RidgeHeight + 7 * h)
     End Sub
 
