@@ -1,9 +1,10 @@
 ' Stand-in for the FileDialogExtenders library (no package registry serves it): instead of hooking
-' the Windows file dialog, the control is shown inside a save dialog of its own (FileDialogForm).
+' the Windows file dialog, the control is shown in a small window whose Save button opens MSDialog,
+' Mono's own save dialog, for the folder and file name.
 Namespace FileDialogExtenders
 
 ''' <summary>
-''' Where the control stands beside the dialog's folder list.
+''' Where the control stands beside the dialog; the stand-in always puts it above its buttons.
 ''' </summary>
 Public Enum AddonWindowLocation
     Right = 1
@@ -11,7 +12,7 @@ Public Enum AddonWindowLocation
 End Enum
 
 ''' <summary>
-''' A user control shown inside a file dialog. MSDialog holds the dialog's settings (Filter,
+''' A user control shown with a file dialog. MSDialog holds the dialog's settings (Filter,
 ''' DefaultExt, FileName, Title ...) and, after ShowDialog returns OK, the chosen FileName.
 ''' </summary>
 Public Class FileDialogControlBase
@@ -19,12 +20,16 @@ Public Class FileDialogControlBase
 
     Private ReadOnly mDialog As New SaveFileDialog()
 
-    ''' <summary>Raised when the user picks another file type; filterIndex is one-based.</summary>
+    ''' <summary>Raised when the user picks another file type; Mono's dialog does not tell, so never.</summary>
     Public Event EventFilterChanged(ByVal sender As IWin32Window, ByVal filterIndex As Integer)
     ''' <summary>Raised when the user accepts a file name; setting Cancel keeps the dialog open.</summary>
     Public Event EventClosingDialog(ByVal sender As Object, ByVal e As CancelEventArgs)
 
-    ''' <summary>The settings of the dialog the control is shown in, and the chosen file name.</summary>
+    Public Sub New()
+        AddHandler mDialog.FileOk, Sub(s, e) RaiseEvent EventClosingDialog(Me, e)
+    End Sub
+
+    ''' <summary>The settings of the dialog the control is shown with, and the chosen file name.</summary>
     <Browsable(False)> _
     Public ReadOnly Property MSDialog As FileDialog
         Get
@@ -39,19 +44,28 @@ Public Class FileDialogControlBase
     Public Property FileDlgType As Win32Types.FileDialogType = Win32Types.FileDialogType.SaveDlg
 
     ''' <summary>
-    ''' Runs before the dialog is built, so an override can still change MSDialog and the FileDlg
+    ''' Runs before the dialog is shown, so an override can still change MSDialog and the FileDlg
     ''' properties. The base does nothing.
     ''' </summary>
     Protected Overridable Sub OnPrepareMSDialog()
     End Sub
 
     ''' <summary>
-    ''' Shows the dialog with this control inside it. On OK, MSDialog.FileName holds the full path.
-    ''' The control is taken out of the dialog again, so the caller still owns and disposes it.
+    ''' Shows this control with Save and Cancel buttons; Save opens MSDialog, and a file chosen
+    ''' there (MSDialog.FileName, the full path) closes both with OK. The control is taken out of
+    ''' the window again, so the caller still owns and disposes it.
     ''' </summary>
     Public Overloads Function ShowDialog(Optional ByVal owner As IWin32Window = Nothing) As DialogResult
         OnPrepareMSDialog()
-        Using dlg As New FileDialogForm(Me)
+        If FileDlgInitialDirectory <> "" Then mDialog.InitialDirectory = FileDlgInitialDirectory
+        Using dlg As New Form() With {.Text = If(mDialog.Title <> "", mDialog.Title, "Save As"), .ClientSize = New Size(Width, Height + 34), _
+                .FormBorderStyle = FormBorderStyle.FixedDialog, .MaximizeBox = False, .MinimizeBox = False, .ShowInTaskbar = False, .StartPosition = FormStartPosition.CenterParent}
+            Dim save As New Button() With {.Text = "Save...", .Location = New Point(Width - 164, Height + 4)}
+            Dim cancel As New Button() With {.Text = "Cancel", .Location = New Point(Width - 82, Height + 4), .DialogResult = DialogResult.Cancel}
+            AddHandler save.Click, Sub() If mDialog.ShowDialog(dlg) = DialogResult.OK Then dlg.DialogResult = DialogResult.OK
+            dlg.Controls.AddRange(New Control() {Me, save, cancel})
+            dlg.AcceptButton = save
+            dlg.CancelButton = cancel
             Try
                 Return dlg.ShowDialog(owner)
             Finally
@@ -59,14 +73,6 @@ Public Class FileDialogControlBase
             End Try
         End Using
     End Function
-
-    Friend Sub RaiseFilterChanged(ByVal sender As IWin32Window, ByVal filterIndex As Integer)
-        RaiseEvent EventFilterChanged(sender, filterIndex)
-    End Sub
-
-    Friend Sub RaiseClosingDialog(ByVal e As CancelEventArgs)
-        RaiseEvent EventClosingDialog(Me, e)
-    End Sub
 End Class
 
 End Namespace
