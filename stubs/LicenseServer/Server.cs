@@ -1,8 +1,9 @@
-// Stand-in for the licence server, which cannot be had here. It listens on localhost and answers
-// each SOAP operation of the activation service (http://service.example/) and Validate of the
-// validation service (https://validation.example/) with a refusal. It never accepts a code and
-// holds no key. Start it with `mono stubs/LicenseServer/bin/Debug/LicenseServer.exe [port]`
-// (default port 8731, the one the App.config files use).
+// Stand-in for the licence server, which cannot be had here. It listens on localhost and refuses
+// the calls the program makes: Activate and Deactivate of the activation service
+// (http://service.example/) and Validate of the validation service (https://validation.example/);
+// any other gets a fault. It never accepts a code and holds no key. Start it with
+// `mono stubs/LicenseServer/bin/Debug/LicenseServer.exe [port]` (default port 8731, the one the
+// App.config files use).
 using System;
 using System.Collections.Generic;
 using System.Net;
@@ -26,10 +27,6 @@ namespace LicenseServer
 		{
 			{ "http://service.example/Activate", "INVALID_ACTIVATION" },
 			{ "http://service.example/Deactivate", "false" },
-			{ "http://service.example/IsValid", "false" },
-			{ "http://service.example/IsSubscription", "false" },
-			{ "http://service.example/ActivationCount", "0" },
-			{ "http://service.example/IsActiveOnMachine", "false" },
 			{ "https://validation.example/Validate", "INVALID" },
 		};
 
