@@ -70,7 +70,6 @@ Public Class DxfAndComboTests
         combo.SelectedIndex = 1
 
         Assert.Equal(1, raised)
-        Assert.Equal("2x8", combo.SelectedItem.Text)
         Assert.Equal(1.5F, combo.LeftValue)
         Assert.Equal(7.25F, combo.RightValue)
     End Sub

@@ -56,15 +56,6 @@ Public Class FtInComboBox
         End Set
     End Property
 
-    Public Property SelectedItem() As FtInListItem
-        Get
-            Return List.SelectedItem
-        End Get
-        Set(ByVal value As FtInListItem)
-            SelectedIndex = List.ListBoxItems.IndexOf(value)
-        End Set
-    End Property
-
     Public Property LeftValue() As Single
         Get
             Return LeftBox.Value
@@ -130,24 +121,6 @@ Public Class FtInComboBox
         End Get
         Set(ByVal value As Boolean)
             FormatBoth(Sub(box) box.ShowUnits = value)
-        End Set
-    End Property
-
-    Public Property ShowDash() As Boolean
-        Get
-            Return LeftBox.ShowDash
-        End Get
-        Set(ByVal value As Boolean)
-            FormatBoth(Sub(box) box.ShowDash = value)
-        End Set
-    End Property
-
-    Public Property ShowMMSeparator() As Boolean
-        Get
-            Return LeftBox.ShowMMSeparator
-        End Get
-        Set(ByVal value As Boolean)
-            FormatBoth(Sub(box) box.ShowMMSeparator = value)
         End Set
     End Property
 

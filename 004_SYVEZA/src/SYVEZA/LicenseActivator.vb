@@ -1,6 +1,6 @@
 Namespace SYVEZA
 ''' <summary>
-''' Activates, checks and deactivates an activation code through the activation service. The
+''' Activates and deactivates an activation code through the activation service. The
 ''' endpoint comes from the application's configuration (contract
 ''' "ActivationService.ActivationServiceSoap"). A service that cannot be reached is NO_INTERNET.
 ''' </summary>
@@ -34,14 +34,6 @@ Public Class LicenseActivator
     ''' <exception cref="ValidationException">NO_INTERNET when the service cannot be reached.</exception>
     Public Function Deactivate(license As String) As Boolean
         Return Send(Function(client) client.Deactivate(Header(), license, MachineCode))
-    End Function
-
-    ''' <summary>
-    ''' Whether the service takes the activation code as valid.
-    ''' </summary>
-    ''' <exception cref="ValidationException">NO_INTERNET when the service cannot be reached.</exception>
-    Public Function IsValid(activationCode As String) As Boolean
-        Return Send(Function(client) client.IsValid(Header(), activationCode))
     End Function
 
     ''' <summary>
