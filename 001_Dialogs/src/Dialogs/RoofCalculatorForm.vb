@@ -5,7 +5,6 @@ Imports System.Runtime.InteropServices
 Imports SYVEZA.LicenseActivator
 Imports Roof_Library.MemberProperties
 
-<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Tests")>
 Namespace Dialogs
 Public Class RoofCalculatorForm
     Private mIsClosing As Boolean
