@@ -205,10 +205,13 @@ Public MustInherit Class MemberProperties
     End Function
 
     ''' <summary>
-    ''' Sizes text, arrows and extension lines to the drawing's scale (text height h, in drawing
-    ''' units), and lets dimension lines lie where they are placed.
+    ''' Sizes text, arrows and extension lines from the text height h (in drawing units), and lets
+    ''' dimension lines lie where they are placed. h comes in suited to the drawing's size, which
+    ''' screen and print fit to their page; a DXF is drawn at its drawing scale, so there h becomes
+    ''' 3/32 in on paper in drawing units, and the caller goes on with that h.
     ''' </summary>
-    Friend Shared Sub SetDrawingSizes(g As SYVEZA.IFtInDraw, h As Single)
+    Friend Shared Sub SetDrawingSizes(g As SYVEZA.IFtInDraw, ByRef h As Single)
+        If g.Destination = SYVEZA.FtInDraw.DestinationType.Dxf Then h = g.RealWorldInchesToCanvasUnits(0.09375F)
         g.TextSettings.FontSize = h
         With g.DimSettings
             .FontSize = h

@@ -147,4 +147,26 @@ Public Class RoofCalculatorFormTests
         Assert.Contains("LINE", dxf)
     End Sub
 
+    ''' <summary>
+    ''' Every text of the DXF stands 3/32 in high on paper at the chosen scale: 4.5 in at 1/4" = 1'
+    ''' (48 in to the paper inch), 9 in at 1/8" = 1' (96), 119.0625 mm at 1:50.
+    ''' </summary>
+    <Fact>
+    Public Sub DxfTextHeightFollowsTheDrawingScale()
+        form.TabControl1.SelectedIndex = 1
+        Dim heights = Function(scale As Integer)
+                          Dim file = Path.Combine(folder, scale & ".dxf")
+                          form.ExportDxf(file, scale)
+                          Dim lines = IO.File.ReadAllLines(file)
+                          Return Enumerable.Range(0, lines.Length).Where(Function(i) lines(i) = "TEXT").
+                              Select(Function(i) Val(lines(Enumerable.Range(i, lines.Length - i).First(Function(j) lines(j).Trim() = "40") + 1))).Distinct()
+                      End Function
+        Assert.Equal({4.5}, heights(48))
+        Assert.Equal({9.0}, heights(96))
+        [Call]("MenuUnitsMetric_Click", form.MenuUnitsMetric, EventArgs.Empty)
+        Dim metric = heights(50)
+        [Call]("MenuUnitsImperial_Click", form.MenuUnitsImperial, EventArgs.Empty)
+        Assert.Equal({119.0625}, metric)
+    End Sub
+
 End Class
