@@ -24,6 +24,8 @@ Public Class DxfAndComboTests
         drawing.DrawLine(144, 72)
         drawing.DrawLine(144, 0)
         drawing.DrawLine(0, 0)
+        drawing.LineDashStyle = Drawing2D.DashStyle.Dash
+        drawing.DrawLine(0, 72)
         drawing.DrawText("COMMON RAFTER", 0, 90)
         drawing.DrawDimensionHorizontal(New PointF(0, 0), New PointF(144, 0), -12)
         drawing.DrawDimensionVertical(New PointF(144, 0), New PointF(144, 72), New PointF(160, 0))
@@ -37,6 +39,7 @@ Public Class DxfAndComboTests
         Assert.Contains("12 Feet-0 Inches", texts)
         Assert.Contains("6 Feet-0 Inches", texts)
         Assert.Contains("13 Feet-5 Inches", texts)
+        Assert.Contains(Tuple.Create(6, "DASHED"), pairs)
     End Sub
 
     <Fact>

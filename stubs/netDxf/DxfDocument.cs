@@ -30,8 +30,16 @@ namespace netDxf
             w.Pair(0, "ENDSEC");
 
             w.Section("TABLES");
-            w.Table("LTYPE", 1);
+            var linetypes = entities.OfType<Line>().Select(l => l.Linetype).Where(t => t != null)
+                                    .GroupBy(t => t.Name).Select(g => g.First()).ToList();
+            w.Table("LTYPE", linetypes.Count + 1);
             w.Pair(0, "LTYPE").Pair(2, "CONTINUOUS").Pair(70, 0).Pair(3, "Solid line").Pair(72, 65).Pair(73, 0).Pair(40, 0.0);
+            foreach (var t in linetypes)
+            {
+                w.Pair(0, "LTYPE").Pair(2, t.Name).Pair(70, 0).Pair(3, "").Pair(72, 65).Pair(73, t.Segments.Length)
+                 .Pair(40, t.Segments.Sum(s => System.Math.Abs(s)));
+                foreach (var s in t.Segments) w.Pair(49, s);
+            }
             w.Pair(0, "ENDTAB");
             w.Table("LAYER", 1);
             w.Pair(0, "LAYER").Pair(2, "0").Pair(70, 0).Pair(62, 7).Pair(6, "CONTINUOUS");

@@ -623,7 +623,8 @@ Namespace SYVEZA
             End Get
         End Property
 
-        ' Kept for callers; the file's lines are continuous and of default weight.
+        ' Kept for callers; the file's lines are of default weight, and continuous but for those drawn
+        ' while LineDashStyle is Dash (see AddLine).
         Public Property LineDashPattern As Single() = {2, 2} Implements IFtInDraw.LineDashPattern
         Public Property LineDashStyle As Drawing2D.DashStyle Implements IFtInDraw.LineDashStyle
         Public Property LineWidth As Single Implements IFtInDraw.LineWidth
@@ -645,8 +646,14 @@ Namespace SYVEZA
             document.AddEntity(entity)
         End Sub
 
+        ''' <summary>
+        ''' While LineDashStyle is Dash the line is DASHED: dashes of 1/4 in and gaps of 1/8 in on
+        ''' paper, at the drawing scale.
+        ''' </summary>
         Private Sub AddLine(ByVal startPoint As PointF, ByVal endPoint As PointF)
-            AddEntity(New netDxf.Entities.Line(ToDxf(startPoint), ToDxf(endPoint)), LineColor)
+            Dim line As New netDxf.Entities.Line(ToDxf(startPoint), ToDxf(endPoint))
+            If LineDashStyle = Drawing2D.DashStyle.Dash Then line.Linetype = New netDxf.Tables.Linetype("DASHED", RealWorldInchesToCanvasUnits(0.25F), -RealWorldInchesToCanvasUnits(0.125F))
+            AddEntity(line, LineColor)
             UpdateExtents(startPoint, endPoint)
         End Sub
 

@@ -18,7 +18,14 @@ namespace netDxf.Entities
         public Line(Vector2 startPoint, Vector2 endPoint) { StartPoint = startPoint; EndPoint = endPoint; }
         public Vector2 StartPoint { get; set; }
         public Vector2 EndPoint { get; set; }
-        internal override void Write(DxfWriter w) => w.Line(StartPoint, EndPoint, Color);
+        /// <summary>Null: the layer's (continuous).</summary>
+        public Linetype Linetype { get; set; }
+        internal override void Write(DxfWriter w)
+        {
+            w.Entity("LINE", Color);
+            if (Linetype != null) w.Pair(6, Linetype.Name);
+            w.Point(10, StartPoint).Point(11, EndPoint);
+        }
     }
 
     public class Circle : EntityObject

@@ -6,8 +6,10 @@ namespace netDxf.Tables
 {
     public class Linetype
     {
-        public Linetype(string name) { Name = name; }
+        public Linetype(string name, params double[] segments) { Name = name; Segments = segments; }
         public string Name { get; }
+        /// <summary>The pattern in drawing units: dashes positive, gaps negative; none is solid.</summary>
+        public double[] Segments { get; }
         public static Linetype Continuous => new Linetype("Continuous");
     }
 
