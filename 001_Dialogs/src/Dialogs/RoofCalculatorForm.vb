@@ -1394,10 +1394,12 @@ Public Class RoofCalculatorForm
     End Function
 
     ''' <summary>
-    ''' Prints pd; a missing printer goes to the status bar.
+    ''' Prints pd; a missing printer goes to the status bar. A preview leaves its own controller on
+    ''' pd (Mono's does), so printing starts from a standard one.
     ''' </summary>
     Private Sub PrintPages()
         Try
+            pd.PrintController = New Printing.StandardPrintController()
             pd.Print()
         Catch ex As Printing.InvalidPrinterException
             ToolStripStatusLabel1.Text = ex.Message
@@ -1418,7 +1420,7 @@ Public Class RoofCalculatorForm
     End Sub
 
     Private Sub pd_EndPrint(ByVal sender As Object, ByVal e As Printing.PrintEventArgs)
-        ToolStripStatusLabel1.Text = If(e.PrintAction = Printing.PrintAction.PrintToPreview, "Preview ready", "Printed")
+        ToolStripStatusLabel1.Text = If(pd.PrintController.IsPreview, "Preview ready", "Printed")
     End Sub
 
     ''' <summary>
@@ -1430,7 +1432,8 @@ Public Class RoofCalculatorForm
             FtInDrawGraphix.PageBounds = e.PageBounds
             FtInDrawGraphix.MarginBounds = e.MarginBounds
             FtInDrawGraphix.Landscape = e.PageSettings.Landscape
-            FtInDrawGraphix.Canvas = e.Graphics
+            ' Mono hands every page the same Graphics, which the canvas would dispose if set again.
+            If FtInDrawGraphix.Canvas IsNot e.Graphics Then FtInDrawGraphix.Canvas = e.Graphics
             DrawTab(FtInDrawGraphix, mPrintPage, True)
             FtInDrawGraphix.PlayDrawing()
         Catch ex As NotImplementedException

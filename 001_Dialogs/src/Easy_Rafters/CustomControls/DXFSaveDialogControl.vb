@@ -43,11 +43,11 @@ Public Class DXFSaveDialogControl
         If Units = Drawing.GraphicsUnit.Inch Then
             ComboBox1.Items.Add(New ListItem("1/16", 192))
             Dim defInd = ComboBox1.Items.Add(New ListItem("1/8", 96))
-            ComboBox1.Items.Add(New ListItem("1/4", 64))
-            Dim hDef = ComboBox1.Items.Add(New ListItem("1/2", 48))
-            Dim qDef = ComboBox1.Items.Add(New ListItem("3/4", 24))
-            Dim pDef = ComboBox1.Items.Add(New ListItem("1", 16))
-            Dim oDef = ComboBox1.Items.Add(New ListItem("1 1/2", 12))
+            ComboBox1.Items.Add(New ListItem("1/4", 48))
+            Dim hDef = ComboBox1.Items.Add(New ListItem("1/2", 24))
+            Dim qDef = ComboBox1.Items.Add(New ListItem("3/4", 16))
+            Dim pDef = ComboBox1.Items.Add(New ListItem("1", 12))
+            Dim oDef = ComboBox1.Items.Add(New ListItem("1 1/2", 8))
         ElseIf Units = Drawing.GraphicsUnit.Millimeter Then
             Dim mDef = ComboBox1.Items.Add(New ListItem("5", 5))
             ComboBox1.Items.Add(New ListItem("10", 10))
