@@ -1082,21 +1082,18 @@ Public Class RoofCalculatorForm
     End Sub
 
     ''' <summary>
-    ''' A slope from the rise and run boxes, or from the degrees box when slopes are in degrees.
+    ''' A slope from the rise and run boxes, the rise as its box shows it (to 1/16), or from the
+    ''' degrees box when slopes are in degrees.
     ''' </summary>
     Private Function ReadSlope(ByVal riseRun As SYVEZA.FtInComboBox, ByVal degrees As ComboBox) As Roof_Library.Slope
-        If Not MenuUnitsDegrees.Checked Then Return New Roof_Library.Slope(riseRun.LeftValue, riseRun.RightValue)
+        If Not MenuUnitsDegrees.Checked Then Return New Roof_Library.Slope(CSng(Math.Round(riseRun.LeftValue * 16) / 16), riseRun.RightValue)
         Dim angle As Single
         If Not Single.TryParse(degrees.Text.TrimEnd("°"c), angle) Then Throw New ArgumentException("The slope """ & degrees.Text & """ is not a number of degrees.")
         Return New Roof_Library.Slope() With {.Mode = Roof_Library.Slope.SlopeMode.Degrees, .Degrees = angle}
     End Function
 
-    ''' <summary>
-    ''' The rise goes into its box as the box shows it (to 1/16), so a slope read back, as the next
-    ''' roof type reads it, is the one shown.
-    ''' </summary>
     Private Sub FillSlope(ByVal slope As Roof_Library.Slope, ByVal riseRun As SYVEZA.FtInComboBox, ByVal degrees As ComboBox)
-        riseRun.LeftValue = CSng(Math.Round(slope.Rise * 16) / 16)
+        riseRun.LeftValue = slope.Rise
         riseRun.RightValue = slope.Run
         degrees.Text = slope.Degrees.ToString("0.##")
     End Sub
