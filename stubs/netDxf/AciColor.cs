@@ -14,11 +14,10 @@ namespace netDxf
 
         public AciColor(Color color) { Index = Nearest(color); }
 
-        /// <summary>Palette index: 0 by block, 256 by layer, 1-255 a colour.</summary>
+        /// <summary>Palette index: 0 by block, 1-255 a colour.</summary>
         public short Index { get; }
 
         public static AciColor ByBlock => new AciColor(0);
-        public static AciColor ByLayer => new AciColor(256);
         public static AciColor Default => new AciColor(7);
 
         public Color ToColor() => Index >= 1 && Index <= 255 ? palette[Index] : Color.Black;

@@ -16,11 +16,11 @@ namespace netDxf
         readonly List<EntityObject> entities = new List<EntityObject>();
 
         /// <summary>Drawing units, written as $INSUNITS.</summary>
-        public DrawingUnits InsUnits { get; set; } = DrawingUnits.Unitless;
+        public DrawingUnits InsUnits { get; set; }
 
         public void AddEntity(EntityObject entity) => entities.Add(entity);
 
-        public bool Save(string file)
+        public void Save(string file)
         {
             var w = new DxfWriter();
             w.Section("HEADER");
@@ -48,7 +48,7 @@ namespace netDxf
                                  .GroupBy(s => s.Name).Select(g => g.First()).ToList();
             w.Table("STYLE", styles.Count + 1);
             w.Pair(0, "STYLE").Pair(2, "STANDARD").Pair(70, 0).Pair(40, 0.0).Pair(41, 1.0).Pair(50, 0.0).Pair(71, 0).Pair(42, 2.5).Pair(3, "txt").Pair(4, "");
-            foreach (var s in styles.Where(s => s.Name != "STANDARD"))
+            foreach (var s in styles)
                 w.Pair(0, "STYLE").Pair(2, s.Name).Pair(70, s.IsVertical ? 4 : 0).Pair(40, s.Height).Pair(41, 1.0)
                  .Pair(50, s.ObliqueAngle).Pair(71, (s.IsBackward ? 2 : 0) + (s.IsUpsideDown ? 4 : 0)).Pair(42, s.Height > 0 ? s.Height : 2.5)
                  .Pair(3, s.FontFile).Pair(4, "");
@@ -61,7 +61,6 @@ namespace netDxf
             w.Pair(0, "EOF");
 
             File.WriteAllText(file, w.ToString(), Encoding.GetEncoding(1252));
-            return true;
         }
     }
 
@@ -80,13 +79,8 @@ namespace netDxf
         public void Section(string name) => Pair(0, "SECTION").Pair(2, name);
         public void Table(string name, int count) => Pair(0, "TABLE").Pair(2, name).Pair(70, count);
 
-        /// <summary>Starts an entity on layer 0; a colour by layer is left out.</summary>
-        public DxfWriter Entity(string type, AciColor color)
-        {
-            Pair(0, type).Pair(8, "0");
-            if (color.Index != 256) Pair(62, (int)color.Index);
-            return this;
-        }
+        /// <summary>Starts an entity on layer 0.</summary>
+        public DxfWriter Entity(string type, AciColor color) => Pair(0, type).Pair(8, "0").Pair(62, (int)color.Index);
 
         public DxfWriter Point(int code, Vector2 p) => Pair(code, p.X).Pair(code + 10, p.Y).Pair(code + 20, 0.0);
 

@@ -3,7 +3,6 @@
 // arrowheads and text its DimensionStyle gives (sizes times DimScaleOverall; colours by block
 // take the entity's colour).
 using System;
-using System.Globalization;
 using netDxf.Tables;
 
 namespace netDxf.Entities
@@ -12,15 +11,12 @@ namespace netDxf.Entities
     {
         protected Dimension(DimensionStyle style) { Style = style; }
 
-        public DimensionStyle Style { get; set; }
+        public DimensionStyle Style { get; }
 
-        /// <summary>Text written in place of the measurement; null writes the measurement.</summary>
         public string UserText { get; set; }
 
         /// <summary>Where the middle of the text goes; null puts it over the middle of the dimension line.</summary>
         public Vector2? TextReferencePoint { get; set; }
-
-        public abstract double Measurement { get; }
 
         internal override TextStyle TextStyleUsed => Style.TextStyle;
 
@@ -64,12 +60,12 @@ namespace netDxf.Entities
             FirstReferencePoint = firstReferencePoint; SecondReferencePoint = secondReferencePoint; Offset = offset; Rotation = rotation;
         }
 
-        public Vector2 FirstReferencePoint { get; set; }
-        public Vector2 SecondReferencePoint { get; set; }
-        public double Offset { get; set; }
-        public double Rotation { get; set; }
+        public Vector2 FirstReferencePoint { get; }
+        public Vector2 SecondReferencePoint { get; }
+        public double Offset { get; }
+        public double Rotation { get; }
 
-        public override double Measurement => Math.Abs((SecondReferencePoint - FirstReferencePoint).Dot(Vector2.Polar(Rotation)));
+        public double Measurement => Math.Abs((SecondReferencePoint - FirstReferencePoint).Dot(Vector2.Polar(Rotation)));
 
         internal override void Write(DxfWriter w)
         {
@@ -88,9 +84,8 @@ namespace netDxf.Entities
             // or from below.
             double reading = (Rotation % 180 + 180) % 180;
             if (reading > 90) reading -= 180;
-            string text = UserText ?? Style.DimPrefix + Math.Round(Measurement, Style.LengthPrecision).ToString(CultureInfo.InvariantCulture) + Style.DimSuffix;
-            if (TextReferencePoint is Vector2 at) WriteText(w, text, at, reading, TextAlignment.MiddleCenter);
-            else WriteText(w, text, (d1 + d2) * 0.5 + Vector2.Polar(reading + 90) * Scaled(Style.TextOffset), reading, TextAlignment.BaselineCenter);
+            if (TextReferencePoint is Vector2 at) WriteText(w, UserText, at, reading, TextAlignment.MiddleCenter);
+            else WriteText(w, UserText, (d1 + d2) * 0.5 + Vector2.Polar(reading + 90) * Scaled(Style.TextOffset), reading, TextAlignment.BaselineCenter);
         }
 
         static Vector2 Foot(Vector2 p, Vector2 onLine, Vector2 n) => p + n * (onLine - p).Dot(n);
@@ -118,8 +113,6 @@ namespace netDxf.Entities
         public Leader(Vector2[] vertexes, DimensionStyle style) : base(style) { Vertexes = vertexes; }
 
         public Vector2[] Vertexes { get; }
-
-        public override double Measurement => 0;
 
         internal override void Write(DxfWriter w)
         {

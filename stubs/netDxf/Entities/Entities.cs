@@ -6,7 +6,7 @@ namespace netDxf.Entities
 {
     public abstract class EntityObject
     {
-        public AciColor Color { get; set; } = AciColor.ByLayer;
+        public AciColor Color { get; set; }
 
         internal virtual TextStyle TextStyleUsed => null;
 
@@ -16,8 +16,8 @@ namespace netDxf.Entities
     public class Line : EntityObject
     {
         public Line(Vector2 startPoint, Vector2 endPoint) { StartPoint = startPoint; EndPoint = endPoint; }
-        public Vector2 StartPoint { get; set; }
-        public Vector2 EndPoint { get; set; }
+        public Vector2 StartPoint { get; }
+        public Vector2 EndPoint { get; }
         /// <summary>Null: the layer's (continuous).</summary>
         public Linetype Linetype { get; set; }
         internal override void Write(DxfWriter w)
@@ -31,8 +31,8 @@ namespace netDxf.Entities
     public class Circle : EntityObject
     {
         public Circle(Vector2 center, double radius) { Center = center; Radius = radius; }
-        public Vector2 Center { get; set; }
-        public double Radius { get; set; }
+        public Vector2 Center { get; }
+        public double Radius { get; }
         internal override void Write(DxfWriter w) => w.Entity("CIRCLE", Color).Point(10, Center).Pair(40, Radius);
     }
 
@@ -41,10 +41,10 @@ namespace netDxf.Entities
     {
         public Arc(Vector2 center, double radius, double startAngle, double endAngle)
         { Center = center; Radius = radius; StartAngle = startAngle; EndAngle = endAngle; }
-        public Vector2 Center { get; set; }
-        public double Radius { get; set; }
-        public double StartAngle { get; set; }
-        public double EndAngle { get; set; }
+        public Vector2 Center { get; }
+        public double Radius { get; }
+        public double StartAngle { get; }
+        public double EndAngle { get; }
         internal override void Write(DxfWriter w) =>
             w.Entity("ARC", Color).Point(10, Center).Pair(40, Radius).Pair(50, StartAngle).Pair(51, EndAngle);
     }
@@ -56,14 +56,14 @@ namespace netDxf.Entities
     public class Text : EntityObject
     {
         public Text(string value, Vector2 position, double height) { Value = value; Position = position; Height = height; }
-        public string Value { get; set; }
-        public Vector2 Position { get; set; }
-        public double Height { get; set; }
+        public string Value { get; }
+        public Vector2 Position { get; }
+        public double Height { get; }
         /// <summary>Degrees counterclockwise.</summary>
         public double Rotation { get; set; }
         public double ObliqueAngle { get; set; }
         public TextAlignment Alignment { get; set; } = TextAlignment.BaselineLeft;
-        public TextStyle Style { get; set; } = new TextStyle("STANDARD", "txt");
+        public TextStyle Style { get; set; }
 
         internal override TextStyle TextStyleUsed => Style;
 
