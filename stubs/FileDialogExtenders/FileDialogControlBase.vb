@@ -8,7 +8,6 @@ Namespace FileDialogExtenders
 ''' </summary>
 Public Enum AddonWindowLocation
     Right = 1
-    Bottom = 2
 End Enum
 
 ''' <summary>
