@@ -36,7 +36,6 @@ Public Class PolygonRoof
     ''' </summary>
     Public Property PolygonHipRafter As PolygonHipRafter = New PolygonHipRafter()
     Public Property PolygonJackRafter As HipJackRafter = New HipJackRafter()
-    <XmlIgnore()> Public Property RidgeHeight As Single
 
 #End Region
 
@@ -53,7 +52,6 @@ Public Class PolygonRoof
         SideLength = CSng(2 * r * Math.Tan(a))
 
         CalculateCommon("Common Rafter", r, 0)
-        RidgeHeight = Heel + r * t
 
         With PolygonHipRafter
             .CalculateHip(New Slope(Slope.Rise, Slope.Run * f) With {.Mode = Slope.Mode}, r * f, Overhang * f, FasciaType, Heel, CSng(t * Math.Sin(a)))
