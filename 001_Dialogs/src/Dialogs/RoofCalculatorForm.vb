@@ -1467,7 +1467,6 @@ Public Class RoofCalculatorForm
         FtInDrawGraphixDxf = New SYVEZA.FtInDrawNetDxf()
         FtInDrawGraphixDxf.DrawingScale = drawingScale
         DrawTab(FtInDrawGraphixDxf, Math.Max(0, Array.IndexOf(DrawingTabs(), TabControl1.SelectedTab)), False)
-        FtInDrawGraphixDxf.EndDrawing()
         FtInDrawGraphixDxf.Save(fileName)
         ToolStripStatusLabel1.Text = "Exported " & IO.Path.GetFileName(fileName)
     End Sub
