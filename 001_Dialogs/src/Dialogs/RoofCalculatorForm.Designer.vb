@@ -244,6 +244,7 @@ Partial Class RoofCalculatorForm
         Me.FtInComboFascia = New SYVEZA.FtInComboBox()
         Me.LabelAltFascia = New System.Windows.Forms.Label()
         Me.FtInComboAltFascia = New SYVEZA.FtInComboBox()
+        Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.HelpProvider1 = New System.Windows.Forms.HelpProvider()
         Me.TimerDemo = New System.Windows.Forms.Timer(Me.components)
