@@ -105,24 +105,27 @@ Public MustInherit Class MemberProperties
 
     ''' <summary>
     ''' Dimensions of the side view: total length, overhang and line length along the top edge,
-    ''' run and rise, heel and seat.
+    ''' run and rise, heel and seat. A text that does not fit between its arrows goes past one end:
+    ''' the run, rise and seat texts past their upper or right end, where the drawing leaves room;
+    ''' the others past their lower end, the heel's below the plate. The overhang's goes past the
+    ''' tail unless a steep or deep tail would bring it down onto the heel's text; then it goes up
+    ''' past the heel, under the line length, which stands further out for that.
     ''' </summary>
     Protected Overridable Sub DrawDimensions(g As SYVEZA.IFtInDraw, h As Single)
         Dim heelPoint As New PointF(0, Heel)
         Dim topPoint = UpperEnd()(0)
         Dim tailPoint = LowerEnd()(0)
         Dim low = LowestY()
-        g.DrawDimensionAligned(heelPoint, topPoint, 2.5F * h)
-        If OverhangRun > 0 Then
-            g.DrawDimensionAligned(tailPoint, heelPoint, 2.5F * h)
-            g.DrawDimensionAligned(tailPoint, topPoint, 5 * h)
-        End If
+        g.DimSettings.TextAltHorizontalPosition = SYVEZA.IDimensionSettings.HorizontalPosition.Right
         g.DrawDimensionHorizontal(heelPoint, topPoint, New PointF(0, low - 4 * h))
         g.DrawDimensionVertical(heelPoint, topPoint, New PointF(topPoint.X + 3 * h, Heel))
-        If SeatCuts().Contains(0) Then
-            g.DrawDimensionVertical(New PointF(0, 0), heelPoint, New PointF(tailPoint.X - 3 * h, 0))
-            g.DrawDimensionHorizontal(New PointF(0, 0), New PointF(Seat, 0), New PointF(0, low - 1.5F * h))
-        End If
+        If SeatCuts().Contains(0) Then g.DrawDimensionHorizontal(New PointF(0, 0), New PointF(Seat, 0), New PointF(0, low - 1.5F * h))
+        If Slope.Tangent <= 1 AndAlso tailPoint.Y >= -h Then g.DimSettings.TextAltHorizontalPosition = SYVEZA.IDimensionSettings.HorizontalPosition.Left
+        If OverhangRun > 0 Then g.DrawDimensionAligned(tailPoint, heelPoint, 2.5F * h)
+        g.DimSettings.TextAltHorizontalPosition = SYVEZA.IDimensionSettings.HorizontalPosition.Left
+        g.DrawDimensionAligned(heelPoint, topPoint, If(OverhangRun > 0, 5, 2.5F) * h)
+        If OverhangRun > 0 Then g.DrawDimensionAligned(tailPoint, topPoint, 7.5F * h)
+        If SeatCuts().Contains(0) Then g.DrawDimensionVertical(New PointF(0, 0), heelPoint, New PointF(tailPoint.X - 3 * h, 0))
     End Sub
 
     ''' <summary>
