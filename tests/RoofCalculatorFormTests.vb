@@ -166,6 +166,25 @@ Public Class RoofCalculatorFormTests
         Assert.Same(before, Roof)
     End Sub
 
+    ''' <summary>
+    ''' A colour picked from the menu is saved, and so are the settings left at their defaults: the
+    ''' next start reads back both (Mono wrote the untouched ones empty).
+    ''' </summary>
+    <Fact>
+    Public Sub APickedColourAndTheUntouchedSettingsComeBackAfterASave()
+        [Call]("LineColor_Click", form.LineColorBlue, EventArgs.Empty)
+        Try
+            Dialogs.SettingsModule.Settings.Save()
+            Dim nextStart As New Global.My.MySettings()
+            Assert.Equal(Color.Blue, nextStart.LineColor)
+            Assert.Equal(Color.Silver, nextStart.BackColor)
+            Assert.Equal(Color.Red, nextStart.DimensionLineColor)
+        Finally
+            [Call]("LineColor_Click", form.LineColorBlack, EventArgs.Empty)
+            Dialogs.SettingsModule.Settings.Save()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub DxfExportWritesTheVisibleTabsDrawing()
         form.TabControl1.SelectedIndex = 1
