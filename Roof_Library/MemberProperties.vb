@@ -116,16 +116,17 @@ Public MustInherit Class MemberProperties
         Dim topPoint = UpperEnd()(0)
         Dim tailPoint = LowerEnd()(0)
         Dim low = LowestY()
+        Dim wallSeat = SeatCuts().Contains(0)
         g.DimSettings.TextAltHorizontalPosition = SYVEZA.IDimensionSettings.HorizontalPosition.Right
         g.DrawDimensionHorizontal(heelPoint, topPoint, New PointF(0, low - 4 * h))
         g.DrawDimensionVertical(heelPoint, topPoint, New PointF(topPoint.X + 3 * h, Heel))
-        If SeatCuts().Contains(0) Then g.DrawDimensionHorizontal(New PointF(0, 0), New PointF(Seat, 0), New PointF(0, low - 1.5F * h))
+        If wallSeat Then g.DrawDimensionHorizontal(New PointF(0, 0), New PointF(Seat, 0), New PointF(0, low - 1.5F * h))
         If Slope.Tangent <= 1 AndAlso tailPoint.Y >= -h Then g.DimSettings.TextAltHorizontalPosition = SYVEZA.IDimensionSettings.HorizontalPosition.Left
         If OverhangRun > 0 Then g.DrawDimensionAligned(tailPoint, heelPoint, 2.5F * h)
         g.DimSettings.TextAltHorizontalPosition = SYVEZA.IDimensionSettings.HorizontalPosition.Left
         g.DrawDimensionAligned(heelPoint, topPoint, If(OverhangRun > 0, 5, 2.5F) * h)
         If OverhangRun > 0 Then g.DrawDimensionAligned(tailPoint, topPoint, 7.5F * h)
-        If SeatCuts().Contains(0) Then g.DrawDimensionVertical(New PointF(0, 0), heelPoint, New PointF(tailPoint.X - 3 * h, 0))
+        If wallSeat Then g.DrawDimensionVertical(New PointF(0, 0), heelPoint, New PointF(tailPoint.X - 3 * h, 0))
     End Sub
 
     ''' <summary>
