@@ -27,6 +27,7 @@ Public Class DxfAndComboTests
         drawing.LineDashStyle = Drawing2D.DashStyle.Dash
         drawing.DrawLine(0, 72)
         drawing.DrawText("COMMON RAFTER", 0, 90)
+        drawing.DimSettings.FontName = "Arial"
         drawing.DrawDimensionHorizontal(New PointF(0, 0), New PointF(144, 0), -12)
         drawing.DrawDimensionVertical(New PointF(144, 0), New PointF(144, 72), New PointF(160, 0))
         drawing.DrawDimensionAligned(New PointF(0, 0), New PointF(144, 72), 12, Nothing)
@@ -40,6 +41,7 @@ Public Class DxfAndComboTests
         Assert.Contains("6 Feet-0 Inches", texts)
         Assert.Contains("13 Feet-5 Inches", texts)
         Assert.Contains(Tuple.Create(6, "DASHED"), pairs)
+        Assert.Contains(Tuple.Create(3, "Arial"), pairs)
     End Sub
 
     <Fact>
@@ -55,6 +57,8 @@ Public Class DxfAndComboTests
         Dim coordinates = pairs.Skip(line).Where(Function(p) p.Item1 = 10 OrElse p.Item1 = 20 OrElse p.Item1 = 11 OrElse p.Item1 = 21).Take(4).Select(Function(p) CDbl(Val(p.Item2)))
         Assert.Equal({11.0, 21.0, 16.0, 21.0}, coordinates)
         Assert.Equal(New RectangleF(11, 21, 5, 0), drawing.DrawingBounds)
+        drawing.DrawLine(1, 1, 2, 0)
+        Assert.Equal(New PointF(9, 2), drawing.LastPoint)
     End Sub
 
     Private Shared Function LumberCombo() As FtInComboBox
@@ -75,6 +79,33 @@ Public Class DxfAndComboTests
         Assert.Equal(1, raised)
         Assert.Equal(1.5F, combo.LeftValue)
         Assert.Equal(7.25F, combo.RightValue)
+    End Sub
+
+    <Fact>
+    Public Sub ListItemsAreFoundInTheListAndComeBackFromSerialization()
+        Dim list As New FtInListBox
+        Dim item As New FtInListItem("2x8", 1.5, 7.25)
+        list.Items.Add(item)
+        Assert.True(list.Items.Contains(item))
+
+        Using stream As New MemoryStream
+            Dim formatter As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            formatter.Serialize(stream, item)
+            stream.Position = 0
+            Dim copy = CType(formatter.Deserialize(stream), FtInListItem)
+            Assert.Equal({"2x8", "1.5", "7.25"}, {copy.Text, copy.LeftValue.ToString(), copy.RightValue.ToString()})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheMetricDrawingScalesEachLoadOnce()
+        Using control As New Easy_Rafters.CustomControls.DXFSaveDialogControl With {.Units = GraphicsUnit.Millimeter, .DrawingScale = 150}
+            control.CreateControl()
+            Dim combo = control.Controls.OfType(Of ComboBox)().Single()
+            Assert.Equal("150", combo.Text)
+            Dim scales = combo.Items.OfType(Of ListItem)().Select(Function(i) CInt(i.Value)).ToList()
+            Assert.Equal(scales.Distinct().Count(), scales.Count)
+        End Using
     End Sub
 
     <Fact>

@@ -21,6 +21,7 @@ Public Class FtInConverterTests
         Assert.Equal("7 200", FtInConverter.FormatForDisplay(7200, FtInConverter.FtInUnits.Millimeters, FtInConverter.BaseUnit.MillimeterBase, FtInConverter.Denominators.Sixteenth, 0, False, False, True))
         Assert.Equal("7200 MM", FtInConverter.FormatForDisplay(7200, FtInConverter.FtInUnits.Millimeters, FtInConverter.BaseUnit.MillimeterBase, FtInConverter.Denominators.Sixteenth, 0, True, False, False))
         Assert.Equal("2 6 1/2", FtInConverter.FormatForDisplay(30.5F, FtInConverter.FtInUnits.FractionalFeetInches, FtInConverter.BaseUnit.InchBase, FtInConverter.Denominators.Sixteenth, 0, False, False, False))
+        Assert.Equal("100 Square Inches", FtInConverter.FormatForDisplay(100, FtInConverter.FtInUnits.SquareInches, FtInConverter.BaseUnit.InchBase, FtInConverter.Denominators.Sixteenth, 0, True, True, False))
         Assert.Equal("1 Feet-0 Inches", FtInConverter.FormatForDisplay(304.8F, FtInConverter.FtInUnits.FractionalFeetInches, FtInConverter.BaseUnit.MillimeterBase, FtInConverter.Denominators.Sixteenth, 0, True, True, False))
     End Sub
 

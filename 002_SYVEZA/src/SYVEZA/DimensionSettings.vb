@@ -466,6 +466,7 @@ Implements IDimensionSettings.Suffix
             .ProximityFixed = Me.ProximityFixed
             .Suffix = Me.Suffix
             .TextAltHorizontalPosition = Me.TextAltHorizontalPosition
+            .TextAltVerticalPosition = Me.TextAltVerticalPosition
             .TextColor = Me.TextColor
             .TextOffset = Me.TextOffset
             .Units = Me.Units
@@ -501,6 +502,7 @@ Implements IDimensionSettings.Suffix
                 Me.ProximityFixed = .ProximityFixed
                 Me.Suffix = .Suffix
                 Me.TextAltHorizontalPosition = .TextAltHorizontalPosition
+                Me.TextAltVerticalPosition = .TextAltVerticalPosition
                 Me.TextColor = .TextColor
                 Me.TextOffset = .TextOffset
                 Me.Units = .Units
@@ -537,6 +539,7 @@ Implements IDimensionSettings.Suffix
             .ProximityFixed = Me.ProximityFixed
             .Suffix = Me.Suffix
             .TextAltHorizontalPosition = Me.TextAltHorizontalPosition
+            .TextAltVerticalPosition = Me.TextAltVerticalPosition
             .TextColor = Me.TextColor
             .TextOffset = Me.TextOffset
             .Units = Me.Units
@@ -572,6 +575,7 @@ Implements IDimensionSettings.Suffix
                 Me.ProximityFixed = .ProximityFixed
                 Me.Suffix = .Suffix
                 Me.TextAltHorizontalPosition = .TextAltHorizontalPosition
+                Me.TextAltVerticalPosition = .TextAltVerticalPosition
                 Me.TextColor = .TextColor
                 Me.TextOffset = .TextOffset
                 Me.Units = .Units

@@ -331,7 +331,8 @@ Public Class DxfDimensionSettings
         Set(value As String)
             m_DefaultFont = value
             ' Rebuilds the GDI+ Font from the current size, style and units. Font is Nothing until
-            ' FontName or FontSize is set. m_VisibleText keeps the font it was created with.
+            ' FontName or FontSize is set. The dimension text style takes the new font too.
+            m_VisibleText.FontFile = value
             Font = New Font(value,
                             FontSize,
                             FontStyle,
@@ -410,10 +411,10 @@ Public Class DxfDimensionSettings
 
             Dim lWeight As Lineweight
             ' The Single is parsed through its text. 25 becomes "25" and maps to the Lineweight
-            ' member numbered 25, while 0.25 does not parse and the weight stays as it was.
-            ' Enum.TryParse also accepts integers that name no member. Only the dimension line
-            ' weight changes; extension lines keep theirs.
-            If System.Enum.TryParse(value.ToString, lWeight) Then
+            ' member numbered 25, while 0.25 does not parse and the weight stays as it was, and
+            ' so does an integer that names no member. Only the dimension line weight changes;
+            ' extension lines keep theirs.
+            If System.Enum.TryParse(value.ToString, lWeight) AndAlso System.Enum.IsDefined(GetType(Lineweight), lWeight) Then
                 m_VisibleDims.DimLineLineweight = lWeight
             End If
 
@@ -500,12 +501,12 @@ Public Class DxfDimensionSettings
     ''' Restore to startup / default settings.
     ''' </summary>
     Public Sub Restore() Implements IDimensionSettings.Restore
-        ' Assigns the backup object itself, not a copy. After this, edits to the current style
-        ' also change the backup until Save runs again. Callers that took the object from
-        ' DimensionStyle earlier keep the old one. Before any Save, this yields the backup as the
-        ' constructor left it, with netDxf defaults. The arrow flags are not reset, so
-        ' Arrow1Visible and Arrow2Visible can disagree with the restored arrowheads.
-        m_VisibleDims = m_InactiveDims ' Restore data.
+        ' Assigns a copy of the backup, so later edits to the current style do not reach it.
+        ' Callers that took the object from DimensionStyle earlier keep the old one. Before any
+        ' Save, this yields the backup as the constructor left it, with netDxf defaults. The arrow
+        ' flags are not reset, so Arrow1Visible and Arrow2Visible can disagree with the restored
+        ' arrowheads.
+        m_VisibleDims = m_InactiveDims.Clone("VisibleDimensions") ' Restore data.
     End Sub
 
     Public Sub Save() Implements IDimensionSettings.Save
@@ -525,9 +526,9 @@ Public Class DxfDimensionSettings
     ''' Restore settings from the private backup.
     ''' </summary>
     Protected Friend Sub RestorePrivate()
-        ' This shares the private backup in the same way as Restore. Before any SavePrivate it
+        ' This copies the private backup in the same way as Restore. Before any SavePrivate it
         ' yields the HiddenDimensions style with netDxf defaults.
-        m_VisibleDims = m_HiddenDims ' Restore data.
+        m_VisibleDims = m_HiddenDims.Clone("VisibleDimensions") ' Restore data.
     End Sub
 
     ''' <summary>

@@ -177,9 +177,9 @@ Public Class DxfTextSettings
     End Sub
 
     Public Sub Restore() Implements ITextSettings.Restore
-        ' Shares the backup object rather than copying it, so edits after Restore also change the
-        ' backup until the next Save. TextStyle then returns a different object than before.
-        m_VisibleText = m_InactiveText
+        ' Copies the backup, so edits after Restore do not change it. TextStyle then returns a
+        ' different object than before.
+        m_VisibleText = m_InactiveText.Clone
     End Sub
 
     Protected Friend Sub SavePrivate()
@@ -187,8 +187,8 @@ Public Class DxfTextSettings
     End Sub
 
     Protected Friend Sub RestorePrivate()
-        ' Shares the private backup in the same way as Restore.
-        m_VisibleText = m_InternalText
+        ' Copies the private backup in the same way as Restore.
+        m_VisibleText = m_InternalText.Clone
     End Sub
 
 #End Region

@@ -256,6 +256,8 @@ Public Class FtInConverter
             Case FtInUnits.DecimalFeet
                 parsedString = Format(value / 12, decPlacesString) & ftUnits
             Case FtInUnits.DecimalFeetInches
+                ' Rounded to the places shown first, so 11.999 carries into the feet.
+                value = CSng(Math.Round(value, decimalPlaces, MidpointRounding.AwayFromZero))
                 'Dimension Temporary variables
                 ptrFt = CType(Fix(value / 12), Integer)
                 ptrIn = CType(Int(value - (ptrFt * 12)), Integer)
@@ -351,7 +353,7 @@ Public Class FtInConverter
                     If mainNumberString.Length > 3 Then
                         ' Groups of three from the right, so "1234567" becomes "1 234 567". Only
                         ' "." is looked for as the decimal point.
-                        For i As Integer = mainNumberString.Length - 3 To 0 Step -3
+                        For i As Integer = mainNumberString.Length - 3 To 1 Step -3
                             'Inserts space for every three digits from the end
                             mainNumberString = mainNumberString.Insert(i, Space(1))
                         Next i
@@ -375,7 +377,7 @@ Public Class FtInConverter
                     End If
 
                     If mainNumberString.Length > 3 Then
-                        For i As Integer = mainNumberString.Length - 3 To 0 Step -3
+                        For i As Integer = mainNumberString.Length - 3 To 1 Step -3
                             'Insert space for every three digits from the end
                             mainNumberString = mainNumberString.Insert(i, Space(1))
                         Next i
@@ -622,9 +624,9 @@ Public Class FtInConverter
 #Region "Private Functions"
 
     ''' <summary>
-    ''' Trailing zeros and a bare point are removed, so "2.0000" gives "2". A single remaining
-    ''' decimal digit is padded, so "2.5000" gives "2.50". FormatNumber groups thousands by the
-    ''' current culture.
+    ''' Trailing zeros after the point and a bare point are removed, so "2.0000" gives "2" and
+    ''' "100" stays "100". A single remaining decimal digit is padded, so "2.5000" gives "2.50".
+    ''' FormatNumber groups thousands by the current culture.
     ''' </summary>
     Private Shared Function FormatDecimals(ByVal d As Double, ByVal decPoints As Integer) As String
         On Error Resume Next
@@ -632,7 +634,7 @@ Public Class FtInConverter
         'Formats to any desired decimal points
         FormatDecimals = FormatNumber(d, decPoints, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
         'Removes trailing .000 from end of string
-        While FormatDecimals.EndsWith("0")
+        While InStr(FormatDecimals, ".") > 0 And FormatDecimals.EndsWith("0")
             FormatDecimals = FormatDecimals.Substring(0, FormatDecimals.Length - 1)
         End While
 

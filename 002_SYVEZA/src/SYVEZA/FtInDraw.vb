@@ -106,6 +106,10 @@ Namespace SYVEZA
 
         Protected Overridable Sub Dispose(ByVal disposing As Boolean)
             If Not disposedValue Then
+                If drawingPen IsNot Nothing Then drawingPen.Dispose()
+                If metafileGraphics IsNot Nothing Then metafileGraphics.Dispose()
+                If drawingMetafile IsNot Nothing Then drawingMetafile.Dispose()
+                If canvasGraphics IsNot Nothing Then canvasGraphics.Dispose()
                 drawingPen = Nothing
                 currentLineColor = Nothing
                 previousLineColor = Nothing
@@ -456,7 +460,10 @@ Namespace SYVEZA
             ' Get new HDC for the screen
             screenHdc = canvasGraphics.GetHdc()
 
-            ' Create new metafile and use it on the screen to record drawing commands
+            ' Release a recording that was never played, then create a new metafile and use it on
+            ' the screen to record drawing commands
+            If metafileGraphics IsNot Nothing Then metafileGraphics.Dispose()
+            If drawingMetafile IsNot Nothing Then drawingMetafile.Dispose()
             drawingMetafile = New Metafile(screenHdc, EmfType.EmfPlusDual)
 
             ' Release HDC from the screen
@@ -665,7 +672,10 @@ Namespace SYVEZA
                 ' because the scale is applied after it.
                 canvasGraphics.TranslateTransform(Me.Margin / Me.ScaleFactor, Me.Margin / Me.ScaleFactor)
 
-                ' Ensure the output units are injected into the drawing
+                ' Ensure the output units are injected into the drawing. The pens start again from
+                ' no transform, so each play applies the unit scale to them once.
+                drawingPen.ResetTransform()
+                dimSettingsValue.Pen.ResetTransform()
                 If Me.Units = System.Drawing.GraphicsUnit.Inch Then
                     ' Scales by 1 / DPI, about 0.0104 at 96 DPI. The millimetre branch uses 25.4 /
                     ' DPI, about 0.2646 at 96 DPI.
@@ -1778,8 +1788,8 @@ Namespace SYVEZA
                     ElseIf (Me.EntryMode = EntryModes.FtInRelative) Then   ' Relative
                         metafileGraphics.DrawLine(drawingPen, LastX + x1, LastY + y1, LastX + x1 + x2, LastY + y1 + y2)
                         UpdateExtents(lastXValue + x1, lastYValue + y1, lastXValue + x1 + x2, lastYValue + y1 + y2)
-                        lastXValue += x2
-                        lastYValue += y2
+                        lastXValue += x1 + x2
+                        lastYValue += y1 + y2
                     End If
                 End If
             Catch ex As Exception
@@ -2099,7 +2109,7 @@ Namespace SYVEZA
                     ' Record last point drawn From, To and Area
                     lastXValue = If(width < 0, x1, x1 + width)
                     lastYValue = If(height < 0, y1, y1 + height)
-                    UpdateExtents(x1, y1, lastXValue, lastYValue)
+                    UpdateExtents(x1, y1, x1 + Math.Abs(width), y1 + Math.Abs(height))
                 End If
             Catch ex As Exception
                 Throw ex
@@ -2197,7 +2207,7 @@ Namespace SYVEZA
                         x1 = a + c + e
                         y1 = b + d + f
 
-                        metafileGraphics.DrawLine(Me.drawingPen, x1, y1, x1 + Me.LastX, y1 + Me.LastY)
+                        metafileGraphics.DrawLine(Me.drawingPen, x1a, y1a, x1, y1)
 
                         lastXValue = x1
                         lastYValue = y1
@@ -2308,7 +2318,7 @@ Namespace SYVEZA
                         m = a + c + e
                         n = b + d + f
 
-                        metafileGraphics.DrawLine(Me.drawingPen, New PointF(x1a, y1a), New PointF(m, n))
+                        metafileGraphics.DrawLine(Me.drawingPen, New PointF(x1a, y1a), New PointF(x1a + m, y1a + n))
 
                         lastXValue = m + lastXValue
                         lastYValue = n + lastYValue
@@ -2698,13 +2708,13 @@ Namespace SYVEZA
                 ' zero run.
                 If startPoint.X = shoulderPoint.X Then
                     If startPoint.Y < shoulderPoint.Y Then
-                        Me.dimAngle = 90
-                    ElseIf startPoint.Y > shoulderPoint.Y Then
                         Me.dimAngle = 270
+                    ElseIf startPoint.Y > shoulderPoint.Y Then
+                        Me.dimAngle = 90
                     End If
                 ElseIf startPoint.Y = shoulderPoint.Y Then
                     If startPoint.X < shoulderPoint.X Then
-                        Me.dimAngle = 180
+                        Me.dimAngle = 0
                     ElseIf startPoint.X > shoulderPoint.X Then
                         Me.dimAngle = 0
                     End If
@@ -2796,18 +2806,18 @@ Namespace SYVEZA
             If startPoint.X = endPoint.X Then
                 If startPoint.Y < endPoint.Y Then
                     Me.dimAngle = 90
-                    Me.extAngle = 90 * Me.dimSide
+                    Me.extAngle = Me.dimAngle + (90 * Me.dimSide)
                 ElseIf startPoint.Y > endPoint.Y Then
                     Me.dimAngle = 270
-                    Me.extAngle = 270 * Me.dimSide
+                    Me.extAngle = Me.dimAngle + (90 * Me.dimSide)
                 End If
             ElseIf startPoint.Y = endPoint.Y Then
                 If startPoint.X < endPoint.X Then
                     Me.dimAngle = 0
-                    Me.extAngle = 0
+                    Me.extAngle = Me.dimAngle + (90 * Me.dimSide)
                 ElseIf startPoint.X > endPoint.X Then
                     Me.dimAngle = 180
-                    Me.extAngle = 180 * Me.dimSide
+                    Me.extAngle = Me.dimAngle + (90 * Me.dimSide)
                 End If
             Else
                 Me.dimAngle = Math.Atan((startPoint.Y - endPoint.Y) / (startPoint.X - endPoint.X)) * (180 / Math.PI)
@@ -2912,18 +2922,18 @@ Namespace SYVEZA
             If startPoint.X = endPoint.X Then
                 If startPoint.Y < endPoint.Y Then
                     Me.dimAngle = 90
-                    Me.extAngle = 90 * Me.dimSide
+                    Me.extAngle = Me.dimAngle + (90 * Me.dimSide)
                 ElseIf startPoint.Y > endPoint.Y Then
                     Me.dimAngle = 270
-                    Me.extAngle = 270 * Me.dimSide
+                    Me.extAngle = Me.dimAngle + (90 * Me.dimSide)
                 End If
             ElseIf startPoint.Y = endPoint.Y Then
                 If startPoint.X < endPoint.X Then
                     Me.dimAngle = 0
-                    Me.extAngle = 0
+                    Me.extAngle = Me.dimAngle + (90 * Me.dimSide)
                 ElseIf startPoint.X > endPoint.X Then
                     Me.dimAngle = 180
-                    Me.extAngle = 180 * Me.dimSide
+                    Me.extAngle = Me.dimAngle + (90 * Me.dimSide)
                 End If
             Else
                 Me.dimAngle = Math.Atan((startPoint.Y - endPoint.Y) / (startPoint.X - endPoint.X)) * (180 / Math.PI)
@@ -2939,9 +2949,10 @@ Namespace SYVEZA
                 ' The distance from the start to pointOnDimLine, times the sine of its angle to
                 ' the measured line, is the perpendicular distance to the dimension line. Example
                 ' with a zero extOffset: start (0, 0), end (10, 0) and point (5, 3) give sqrt(34)
-                ' = 5.83 and Atan(0.6) = 0.540 rad, so 5.83 x 0.514 = 3.0.
+                ' = 5.83 and Atan(0.6) = 0.540 rad, so 5.83 x 0.514 = 3.0. Atan cannot tell the
+                ' side, so only the size is taken; extAngle already points to dimSide.
                 Dim radIncident = CSng(Math.Atan((startPoint.Y - pointOnDimLine.Y) / (startPoint.X - pointOnDimLine.X))) - CSng(Me.dimAngle * (Math.PI / 180))
-                Dim py = CSng(pointCurrentSquared * Math.Sin(radIncident))
+                Dim py = CSng(Math.Abs(pointCurrentSquared * Math.Sin(radIncident)))
 
                 Me.ext1Offset = LinearMath.DegreesDistance(Me.extAngle, py)
                 Me.ext2Offset = Me.ext1Offset
@@ -3061,7 +3072,9 @@ Namespace SYVEZA
                 End Select
 
             End If
-            If startPoint.X <= endPoint.X AndAlso dimLineOffset < 0 Then
+            ' The lengths above suit an upward extension from left to right and a downward one
+            ' from right to left; the other two cases swap them.
+            If (startPoint.X < endPoint.X) = (dimLineOffset < 0) Then
                 Dim h As Single = ext1Length
                 Me.ext1Length = Me.ext2Length
                 Me.ext2Length = h
@@ -3576,11 +3589,11 @@ Namespace SYVEZA
                     ' Both points have the same Y and Z coordinates
                     If dimLineDirection.Y < 0 Then
                         Me.dimSide = -1
-                        Me.extAngle = 150
+                        Me.extAngle = 330
                         txtAngle = 30
                     ElseIf dimLineDirection.Y > 0 Then
                         Me.dimSide = 1
-                        Me.extAngle = 300
+                        Me.extAngle = 150
                         txtAngle = 30
                     ElseIf dimLineDirection.Z < 0 Then
                         Me.dimSide = -1
@@ -3616,11 +3629,11 @@ Namespace SYVEZA
                     ' Both points have the same Z and Y coordinates
                     If dimLineDirection.Y < 0 Then
                         Me.dimSide = -1
-                        Me.extAngle = 150
+                        Me.extAngle = 330
                         txtAngle = 30
                     ElseIf dimLineDirection.Y > 0 Then
                         Me.dimSide = 1
-                        Me.extAngle = 300
+                        Me.extAngle = 150
                         txtAngle = 30
                     ElseIf dimLineDirection.Z < 0 Then
                         Me.dimSide = -1

@@ -697,7 +697,7 @@ Namespace SYVEZA
 
         ''' <summary>
         ''' In relative mode (x1, y1) is an offset from the last point and (x2, y2) an offset from
-        ''' that start, and the last point moves by (x2, y2), as in FtInDraw.
+        ''' that start, and the last point moves to the end, as in FtInDraw.
         ''' </summary>
         Public Sub DrawLine(ByVal x1 As Single, ByVal y1 As Single, ByVal x2 As Single, ByVal y2 As Single) Implements IFtInDraw.DrawLine
             If EntryMode = FtInDraw.EntryModes.FtInAbsolute Then
@@ -705,7 +705,7 @@ Namespace SYVEZA
                 LastPoint = New PointF(x2, y2)
             Else
                 AddLine(New PointF(lastXValue + x1, lastYValue + y1), New PointF(lastXValue + x1 + x2, lastYValue + y1 + y2))
-                LastPoint = New PointF(lastXValue + x2, lastYValue + y2)
+                LastPoint = New PointF(lastXValue + x1 + x2, lastYValue + y1 + y2)
             End If
         End Sub
 

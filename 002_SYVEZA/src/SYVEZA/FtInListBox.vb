@@ -64,7 +64,7 @@ Public Class FtInListBox
         End Function
 
         Public Function Contains(item As FtInListItem) As Boolean
-            Return Me.Items.Contains(item)
+            Return mListFtInListBox.ListBoxItems.Contains(item)
         End Function
 
         ''' <summary>
@@ -170,13 +170,16 @@ Public Class FtInListBox
         End Get
 
         Set(value As FtInListBoxItemCollection)
-            ' A null value is ignored. Otherwise the base list is cleared and reloaded from the
-            ' new collection.
+            ' A null value is ignored. Otherwise the entries of the new collection are copied, and
+            ' the base list is cleared and reloaded from the copy; this box keeps its own view.
             If (Not value Is Nothing) Then
-                mListFtInListBoxItems = value
+                Dim entries As New List(Of FtInListItem)
+                For Each cur As FtInListItem In value
+                    entries.Add(cur)
+                Next
                 MyBase.Items.Clear()
 
-                For Each cur As FtInListItem In value
+                For Each cur As FtInListItem In entries
                     Dim addIndex As Integer = MyBase.Items.Add(cur)
                 Next
 
@@ -212,6 +215,7 @@ Public Class FtInListBox
         pe.DrawFocusRectangle()
 
         Dim dRect As Rectangle = pe.Bounds
+        Dim textBrush As New SolidBrush(pe.ForeColor)
         If Not DesignMode() Then
             ' Index is -1 when an empty list paints, and it may point past the end right after a
             ' removal, so both cases are skipped.
@@ -223,12 +227,12 @@ Public Class FtInListBox
                     ' at x = 148.
                     If ListAlignment = HorizontalAlignment.Right Then
                         Dim sz As SizeF = pe.Graphics.MeasureString(_item.Text, Me.Font, Me.Width)
-                        pe.Graphics.DrawString(_item.Text, Me.Font, New SolidBrush(pe.ForeColor), dRect.Right - sz.Width - INTXX, dRect.Top)
+                        pe.Graphics.DrawString(_item.Text, Me.Font, textBrush, dRect.Right - sz.Width - INTXX, dRect.Top)
                     ElseIf ListAlignment = HorizontalAlignment.Left Then
-                        pe.Graphics.DrawString(_item.Text, Me.Font, New SolidBrush(pe.ForeColor), dRect.Left + INTXX, dRect.Top)
+                        pe.Graphics.DrawString(_item.Text, Me.Font, textBrush, dRect.Left + INTXX, dRect.Top)
                     ElseIf ListAlignment = HorizontalAlignment.Center Then
                         Dim sz As SizeF = pe.Graphics.MeasureString(_item.Text, Me.Font, Me.Width)
-                        pe.Graphics.DrawString(_item.Text, Me.Font, New SolidBrush(pe.ForeColor), CSng(dRect.Left + (CDbl(Me.Width) / CDbl(2)) - (sz.Width / CSng(2))), dRect.Top)
+                        pe.Graphics.DrawString(_item.Text, Me.Font, textBrush, CSng(dRect.Left + (CDbl(Me.Width) / CDbl(2)) - (sz.Width / CSng(2))), dRect.Top)
                     End If
                 End If
             End If
@@ -236,9 +240,10 @@ Public Class FtInListBox
             ' In the designer there are no real entries, so only the control Name is shown in the
             ' first row.
             If pe.Index = 0 Then
-                pe.Graphics.DrawString(Me.Name, pe.Font, New SolidBrush(pe.ForeColor), dRect.Left, dRect.Top)
+                pe.Graphics.DrawString(Me.Name, pe.Font, textBrush, dRect.Left, dRect.Top)
             End If
         End If
+        textBrush.Dispose()
         dRect = New Rectangle()
         MyBase.OnDrawItem(pe)
     End Sub

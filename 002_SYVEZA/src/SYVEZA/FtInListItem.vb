@@ -79,6 +79,15 @@ Public Class FtInListItem
         Return New FtInListItem(_Text, _LeftValue, _RightValue)
     End Function
 
+    ''' <summary>
+    ''' Reads back what GetObjectData stored.
+    ''' </summary>
+    Protected Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
+        _Text = info.GetString("Text")
+        _LeftValue = info.GetSingle("Leftvalue")
+        _RightValue = info.GetSingle("Rightvalue")
+    End Sub
+
     Public Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext) Implements System.Runtime.Serialization.ISerializable.GetObjectData
         ' Stored under the names "Text", "Leftvalue" and "Rightvalue". Code reading the data back
         ' must use exactly these names and this casing.

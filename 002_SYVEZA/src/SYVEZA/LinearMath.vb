@@ -626,7 +626,7 @@ Public NotInheritable Class LinearMath
                                        CSng(cy2 + h*(center2.X - center1.X)/d))
 
             ' See if we have 1 or 2 solutions.
-            If d = radius1 + radius2 Then
+            If d = radius1 + radius2 OrElse d = Math.Abs(radius1 - radius2) Then
                 Return New List(Of PointF) From {intersection1}
             Else
                 Return New List(Of PointF) From {intersection1, intersection2}

@@ -153,10 +153,10 @@ Public Class TextSettings
             saveTexts = New TextSettings()
         End If
 
-        ' Units is copied last, so the fonts rebuilt by the FontName, FontSize and FontStyle
-        ' setters use the copy's earlier Units, which is inch on the first Save. A later Save
-        ' overwrites the single snapshot.
+        ' Units is copied first, so the fonts rebuilt by the FontName, FontSize and FontStyle
+        ' setters use the saved Units. A later Save overwrites the single snapshot.
         With saveTexts
+            .Units = Units
             .Color = Color
             .Font = Font
             .FontName = FontName
@@ -166,7 +166,6 @@ Public Class TextSettings
             .TextAlignment = TextAlignment
             .Slant = Slant
             .TextOffset = TextOffset
-            .Units = Units
 
         End With
     End Sub
@@ -176,6 +175,7 @@ Public Class TextSettings
         ' Restore does nothing before the first Save. Because it goes through the Color setter,
         ' PreviousColor afterwards is the color that was in effect just before Restore.
         If saveTexts IsNot Nothing Then
+            Units = saveTexts.Units
             Color = saveTexts.Color
             Font = saveTexts.Font
             FontName = saveTexts.FontName
@@ -185,7 +185,6 @@ Public Class TextSettings
             TextAlignment = saveTexts.TextAlignment
             Slant = saveTexts.Slant
             TextOffset = saveTexts.TextOffset
-            Units = saveTexts.Units
 
         End If
     End Sub
@@ -199,6 +198,7 @@ Public Class TextSettings
         End If
 
         With savePrivateTexts
+            .Units = Units
             .Color = Color
             .Font = Font
             .FontName = FontName
@@ -208,7 +208,6 @@ Public Class TextSettings
             .TextAlignment = TextAlignment
             .Slant = Slant
             .TextOffset = TextOffset
-            .Units = Units
 
         End With
     End Sub
@@ -216,6 +215,7 @@ Public Class TextSettings
 
     Protected Friend Sub RestorePrivate()
         If savePrivateTexts IsNot Nothing Then
+            Units = savePrivateTexts.Units
             Color = savePrivateTexts.Color
             Font = savePrivateTexts.Font
             FontName = savePrivateTexts.FontName
@@ -225,7 +225,6 @@ Public Class TextSettings
             TextAlignment = savePrivateTexts.TextAlignment
             Slant = savePrivateTexts.Slant
             TextOffset = savePrivateTexts.TextOffset
-            Units = savePrivateTexts.Units
 
         End If
     End Sub

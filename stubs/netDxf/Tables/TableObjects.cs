@@ -19,7 +19,7 @@ namespace netDxf.Tables
         public TextStyle(string name, string font) { Name = name; FontFile = font; }
 
         public string Name { get; }
-        public string FontFile { get; }
+        public string FontFile { get; set; }
         /// <summary>Fixed text height; 0 leaves the height to the text or dimension.</summary>
         public double Height { get; set; }
         public bool IsBackward { get; set; }

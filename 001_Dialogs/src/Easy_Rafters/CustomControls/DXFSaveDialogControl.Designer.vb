@@ -7,7 +7,6 @@ Partial Class DXFSaveDialogControl
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
-            MyBase.Dispose(disposing)
             If disposing Then
                 If components IsNot Nothing Then
                     components.Dispose()

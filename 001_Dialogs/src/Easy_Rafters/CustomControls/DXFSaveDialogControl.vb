@@ -57,7 +57,7 @@ Public Class DXFSaveDialogControl
             Dim dQIndex = ComboBox1.Items.Add(New ListItem("75", 75))
             ComboBox1.Items.Add(New ListItem("100", 100))
             Dim dHIndex = ComboBox1.Items.Add(New ListItem("125", 125))
-            ComboBox1.Items.Add(New ListItem("10", 10))
+            ComboBox1.Items.Add(New ListItem("150", 150))
             ComboBox1.Items.Add(New ListItem("200", 200))
         End If
 
