@@ -1117,7 +1117,7 @@ Namespace SYVEZA
                 ' Slant is in degrees and is converted to radians before Shear. Shear prepends, so
                 ' it acts in the text's own rotated frame and the text leans along its baseline.
                 Dim shearMatrix = metafileGraphics.Transform
-                shearMatrix.Shear(CSng(Me.TextSettings.Slant * (Math.PI / 180)), 0)
+                shearMatrix.Shear(CSng(Me.TextSettings.Slant * LinearMath.DegToRad), 0)
                 metafileGraphics.Transform = shearMatrix
             End If
 
@@ -2054,7 +2054,7 @@ Namespace SYVEZA
                     x = origin.X
                     y = origin.Y - distance
                 Else
-                    angleIndegrees = CSng(angleIndegrees * (Math.PI / 180))
+                    angleIndegrees = CSng(angleIndegrees * LinearMath.DegToRad)
 
                     If angleIndegrees >= 0 AndAlso angleIndegrees <= 90 Then
                         x = origin.X + CSng(distance * Math.Cos(angleIndegrees))
@@ -2632,7 +2632,7 @@ Namespace SYVEZA
                 ' Atan only returns -90 to 90 degrees, so the arrow code below adds 180 for
                 ' leaders running leftward. A vertical leader divides by zero, which gives an
                 ' infinite slope and so plus or minus 90.
-                Me.dimAngle = Math.Atan((shoulderPoint.Y - startPoint.Y) / (shoulderPoint.X - startPoint.X)) * (180 / Math.PI)
+                Me.dimAngle = Math.Atan((shoulderPoint.Y - startPoint.Y) / (shoulderPoint.X - startPoint.X)) * LinearMath.RadToDeg
 
                 ' Draw arrow heads on dimension line 
                 Dim arrowRight = LinearMath.DegreesDistance(dimAngle + If(startPoint.X < shoulderPoint.X, 25, 205), Me.DimSettings.ArrowSize)
@@ -2719,7 +2719,7 @@ Namespace SYVEZA
                         Me.dimAngle = 0
                     End If
                 Else
-                    Me.dimAngle = Math.Atan((shoulderPoint.Y - startPoint.Y) / (shoulderPoint.X - startPoint.X)) * (180 / Math.PI)
+                    Me.dimAngle = Math.Atan((shoulderPoint.Y - startPoint.Y) / (shoulderPoint.X - startPoint.X)) * LinearMath.RadToDeg
                 End If
 
                 ' Draw arrow heads on dimension line 
@@ -2820,7 +2820,7 @@ Namespace SYVEZA
                     Me.extAngle = Me.dimAngle + (90 * Me.dimSide)
                 End If
             Else
-                Me.dimAngle = Math.Atan((startPoint.Y - endPoint.Y) / (startPoint.X - endPoint.X)) * (180 / Math.PI)
+                Me.dimAngle = Math.Atan((startPoint.Y - endPoint.Y) / (startPoint.X - endPoint.X)) * LinearMath.RadToDeg
                 ' Extension lines stand perpendicular to the dimension line, on the side given by
                 ' dimSide. Example: a line at 30 degrees with a negative offset gets extensions at
                 ' -60.
@@ -2936,7 +2936,7 @@ Namespace SYVEZA
                     Me.extAngle = Me.dimAngle + (90 * Me.dimSide)
                 End If
             Else
-                Me.dimAngle = Math.Atan((startPoint.Y - endPoint.Y) / (startPoint.X - endPoint.X)) * (180 / Math.PI)
+                Me.dimAngle = Math.Atan((startPoint.Y - endPoint.Y) / (startPoint.X - endPoint.X)) * LinearMath.RadToDeg
                 Me.extAngle = Me.dimAngle + (90 * Me.dimSide)
             End If
 
@@ -2951,7 +2951,7 @@ Namespace SYVEZA
                 ' with a zero extOffset: start (0, 0), end (10, 0) and point (5, 3) give sqrt(34)
                 ' = 5.83 and Atan(0.6) = 0.540 rad, so 5.83 x 0.514 = 3.0. Atan cannot tell the
                 ' side, so only the size is taken; extAngle already points to dimSide.
-                Dim radIncident = CSng(Math.Atan((startPoint.Y - pointOnDimLine.Y) / (startPoint.X - pointOnDimLine.X))) - CSng(Me.dimAngle * (Math.PI / 180))
+                Dim radIncident = CSng(Math.Atan((startPoint.Y - pointOnDimLine.Y) / (startPoint.X - pointOnDimLine.X))) - CSng(Me.dimAngle * LinearMath.DegToRad)
                 Dim py = CSng(Math.Abs(pointCurrentSquared * Math.Sin(radIncident)))
 
                 Me.ext1Offset = LinearMath.DegreesDistance(Me.extAngle, py)
@@ -2991,10 +2991,10 @@ Namespace SYVEZA
                 End If
             End If
 
-            Me.textAngle = If(Me.IsMirroredX = True, CSng(Me.dimAngle + 180), CSng(Me.dimAngle))
+            Me.textAngle = If(Me.IsMirroredX = True, Me.dimAngle + 180, Me.dimAngle)
 
             ' Draw the text
-            Me.DrawDimensionText(Me.dimText, Me.textPoint, CSng(Me.textAngle), ali)
+            Me.DrawDimensionText(Me.dimText, Me.textPoint, Me.textAngle, ali)
 
         End Sub
 
@@ -3019,7 +3019,7 @@ Namespace SYVEZA
             ' The dimension line runs in the order of the points. Extension lines go straight up
             ' for a positive offset and straight down for a negative one.
             Me.dimAngle = If(startPoint.X < endPoint.X, 0, 180)
-            Me.extAngle = If(dimLineOffset < 0, -(90 * 1), (90 * 1))
+            Me.extAngle = If(dimLineOffset < 0, -90, 90)
 
             ' Horizontal distance only; a difference in height does not count. Example: (2, 5) to
             ' (10, 1) measures 8.
@@ -3149,7 +3149,7 @@ Namespace SYVEZA
             If Me.dimSide = 0 Then Me.dimSide = 1
 
             ' Calculate the angles of the dimension line and extension lines
-            Me.dimAngle = If(startPoint.X > endPoint.X, 180, 0) * 1
+            Me.dimAngle = If(startPoint.X > endPoint.X, 180, 0)
             Me.extAngle = If(Me.dimSide = 1, 90, -90)
 
             Me.dimLength = Math.Abs(endPoint.X - startPoint.X)
@@ -3226,9 +3226,9 @@ Namespace SYVEZA
 
             ' Draw the text
             Me.textAngle = 0
-            ' textAngle is in radians and 57.29577951308232 is 180 / pi. It is 0 here, so the text
+            ' textAngle is in radians. It is 0 here, so the text
             ' is horizontal.
-            Me.DrawDimensionText(Me.dimText, Me.textPoint, CSng(Me.textAngle * 57.29577951308232), ali)
+            Me.DrawDimensionText(Me.dimText, Me.textPoint, CSng(Me.textAngle * LinearMath.RadToDeg), ali)
 
         End Sub
 
@@ -3352,7 +3352,7 @@ Namespace SYVEZA
             End If
 
             ' Draw the text
-            Me.DrawDimensionText(Me.dimText, Me.textPoint, CSng(Me.textAngle * 57.29577951308232), ali) 'radians to degrees convertion
+            Me.DrawDimensionText(Me.dimText, Me.textPoint, CSng(Me.textAngle * LinearMath.RadToDeg), ali) 'radians to degrees convertion
         End Sub
 
         Public Sub DrawDimensionVertical(ByVal startX As Single, ByVal startY As Single, ByVal endPoint As PointF, ByVal pointOnDimLine As PointF, Optional ByVal text As String = Nothing) Implements IFtInDraw.DrawDimensionVertical
@@ -3446,7 +3446,7 @@ Namespace SYVEZA
 
             ' Draw the text
             ali = StringAlignment.Center
-            Me.DrawDimensionText(Me.dimText, Me.textPoint, CSng(Me.textAngle * 57.29577951308232), ali)
+            Me.DrawDimensionText(Me.dimText, Me.textPoint, CSng(Me.textAngle * LinearMath.RadToDeg), ali)
         End Sub
 
         ' Converts an isometric point into drawing co-ordinates. In relative entry mode the
@@ -3670,7 +3670,7 @@ Namespace SYVEZA
                     Me.dimAngle = 180
                 End If
             Else
-                Me.dimAngle = Math.Atan((point1.Y - point2.Y) / (point1.X - point2.X)) * (180 / Math.PI)
+                Me.dimAngle = Math.Atan((point1.Y - point2.Y) / (point1.X - point2.X)) * LinearMath.RadToDeg
             End If
 
             ' Calculate the rotation angle for the offset point relative to the incident angle of the dimension line
@@ -3692,7 +3692,7 @@ Namespace SYVEZA
                 pointSquared = CSng(Math.Sqrt((dimLineDirection.X - point1.X + Me.extOffset.X) ^ 2 + (dimLineDirection.Y - point1.Y + Me.extOffset.Y) ^ 2))
                 ' The same perpendicular-distance construction as in the aligned dimension. It
                 ' uses the plain X and Y of dimLineDirection against the converted point1.
-                radIncident = CSng(Math.Atan((point1.Y - dimLineDirection.Y) / (point1.X - dimLineDirection.X))) - CSng(Me.dimAngle * (Math.PI / 180))
+                radIncident = CSng(Math.Atan((point1.Y - dimLineDirection.Y) / (point1.X - dimLineDirection.X))) - CSng(Me.dimAngle * LinearMath.DegToRad)
                 py = CSng(pointSquared * Math.Sin(radIncident))
                 Me.ext1Offset = LinearMath.DegreesDistance(Me.extAngle, py)
                 Me.ext2Offset = Me.ext1Offset
