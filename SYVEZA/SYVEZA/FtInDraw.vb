@@ -509,8 +509,8 @@ Namespace SYVEZA
             ' drawn on it, so the crosses widen those bounds to the scaled size. Throws
             ' NullReferenceException if no recording is open, so it cannot be called twice in a
             ' row.
-            Dim scaledWidth As Single
-            Dim scaledHeight As Single
+            Dim extraWidth As Single
+            Dim extraHeight As Single
             Dim negativeAdjustX As Single
             Dim negativeAdjustY As Single
             Dim negativeOffsetX As Single
@@ -525,10 +525,10 @@ Namespace SYVEZA
             If Me.ScreenScaleFactor > 1 AndAlso (Me.Destination = DestinationType.Screen OrElse Me.Destination = DestinationType.PrintPreview) Then
 
                 ' Calculate the exact delta width and height gained when scaling the drawing up
-                scaledWidth = Me.DrawingBounds.Width * Me.ScreenScaleFactor - Me.DrawingBounds.Width
+                extraWidth = Me.DrawingBounds.Width * Me.ScreenScaleFactor - Me.DrawingBounds.Width
                 ' Extra size gained by scaling. Example: a width of 100 with ScreenScaleFactor 2
                 ' gives 200 - 100 = 100.
-                scaledHeight = Me.DrawingBounds.Height * Me.ScreenScaleFactor - Me.DrawingBounds.Height
+                extraHeight = Me.DrawingBounds.Height * Me.ScreenScaleFactor - Me.DrawingBounds.Height
 
                 ' Calculate the additional adjustment required to move the expanded drawing back onto
                 ' it's otherwise centered position
@@ -536,14 +536,14 @@ Namespace SYVEZA
                     ' Share of the extra width that lies left of zero, in proportion to how far
                     ' MinX is below zero. Example: MinX -20, width 100 and extra 100 give 20 on
                     ' the left, and the remaining 80 goes to the right corner.
-                    negativeAdjustX = Math.Abs(Me.MinX.Value) / Me.DrawingBounds.Width * scaledWidth
-                    negativeOffsetX = scaledWidth - negativeAdjustX
+                    negativeAdjustX = Math.Abs(Me.MinX.Value) / Me.DrawingBounds.Width * extraWidth
+                    negativeOffsetX = extraWidth - negativeAdjustX
                 End If
 
                 ' Same split for the height, using MinY.
                 If Me.MinY.Value < 0 Then
-                    negativeAdjustY = Math.Abs(Me.MinY.Value) / Me.DrawingBounds.Height * scaledHeight
-                    negativeOffsetY = scaledHeight - negativeAdjustY
+                    negativeAdjustY = Math.Abs(Me.MinY.Value) / Me.DrawingBounds.Height * extraHeight
+                    negativeOffsetY = extraHeight - negativeAdjustY
                 End If
 
                 ' Draw a point at the position where the left bottom corner is
@@ -944,13 +944,13 @@ Namespace SYVEZA
         ''' Mirroring affects only x.
         ''' </summary>
         Private Sub UpdateExtents(ByVal x As Single, ByVal y As Single)
-            Dim i As Single
+            Dim extentX As Single
             If Me.mirroredX = False Then
-                i = x + originOffset.X
+                extentX = x + originOffset.X
             Else
-                i = (-x) + originOffset.X
+                extentX = (-x) + originOffset.X
             End If
-            Me.MinX = i
+            Me.MinX = extentX
             Me.MinY = y + originOffset.Y
 
             Me.MaxX = If(Me.mirroredX = False, x + originOffset.X, (-x) + originOffset.X)
@@ -967,9 +967,9 @@ Namespace SYVEZA
         End Sub
 
         Private Sub UpdateExtents(ByVal points As IEnumerable(Of PointF))
-            Dim j As PointF
-            For Each j In points
-                UpdateExtents(j.X, j.Y)
+            Dim point As PointF
+            For Each point In points
+                UpdateExtents(point.X, point.Y)
             Next
         End Sub
 
@@ -1548,14 +1548,14 @@ Namespace SYVEZA
 
         ' Draws text with either a hatched or a linear gradient effect
         Private Sub DrawPatternedText(ByVal text As String, ByVal origin As PointF, ByVal hatched As Boolean)
-            Dim SizeF1 As SizeF
+            Dim textSize As SizeF
             Dim customBrush As Brush
 
-            SizeF1 = metafileGraphics.MeasureString(text, Me.TextSettings.Font)
+            textSize = metafileGraphics.MeasureString(text, Me.TextSettings.Font)
             If hatched = True Then
                 customBrush = New HatchBrush(HatchStyle.DiagonalBrick, System.Drawing.Color.Blue, System.Drawing.Color.Yellow)
             Else
-                customBrush = New LinearGradientBrush(New RectangleF(New PointF(0, 0), SizeF1), System.Drawing.Color.Blue, System.Drawing.Color.Yellow, LinearGradientMode.ForwardDiagonal)
+                customBrush = New LinearGradientBrush(New RectangleF(New PointF(0, 0), textSize), System.Drawing.Color.Blue, System.Drawing.Color.Yellow, LinearGradientMode.ForwardDiagonal)
             End If
             metafileGraphics.DrawString(text, Me.TextSettings.Font, customBrush, origin)
         End Sub
@@ -1627,12 +1627,12 @@ Namespace SYVEZA
 
         ' Draws the text passed sheared by the given factor
         Private Sub DrawShearedText(ByVal text As String, ByVal origin As PointF, ByVal shearFactor As Single)
-            Dim Brush1 As Brush
+            Dim textBrush As Brush
             Dim x1 As Single
             Dim y2 As Single
             Dim tr As Drawing2D.Matrix
 
-            Brush1 = Brushes.Black
+            textBrush = Brushes.Black
             x1 = origin.X
             y2 = origin.Y
             ' The translation and shear stay on the metafile transform after this method returns.
@@ -1642,7 +1642,7 @@ Namespace SYVEZA
             tr.Shear(shearFactor, 0)
             metafileGraphics.Transform = tr
 
-            metafileGraphics.DrawString(text, Me.TextSettings.Font, Brush1, 0, 0)
+            metafileGraphics.DrawString(text, Me.TextSettings.Font, textBrush, 0, 0)
 
         End Sub
 #End Region
@@ -1723,21 +1723,21 @@ Namespace SYVEZA
         ''' Exception without the original.
         ''' </summary>
         Public Sub DrawPoint(ByVal x As Single, ByVal y As Single, ByVal pointSize As Single) Implements IFtInDraw.DrawPoint
-            Dim yy As Single
+            Dim halfSize As Single
 
             'Calculation to draw a point on the screen
             Try
                 If metafileGraphics IsNot Nothing Then
                     ' Half the size, so a pointSize of 1 gives arms of 0.5 on each side.
-                    yy = pointSize / 2
+                    halfSize = pointSize / 2
                     If (Me.EntryMode = EntryModes.FtInAbsolute) Then ' Absolute
                         ' Draw a cross
-                        DrawLine(x - yy, y, x + yy, y)
-                        DrawLine(x, y - yy, x, y + yy)
+                        DrawLine(x - halfSize, y, x + halfSize, y)
+                        DrawLine(x, y - halfSize, x, y + halfSize)
                     ElseIf (Me.EntryMode = EntryModes.FtInRelative) Then ' Relative
                         ' Draw a cross
-                        DrawLine(lastXValue + x - yy, lastYValue + y, lastXValue + x + yy, lastYValue + y)
-                        DrawLine(lastXValue + x, lastYValue + y - yy, lastXValue + x, lastYValue + y + yy)
+                        DrawLine(lastXValue + x - halfSize, lastYValue + y, lastXValue + x + halfSize, lastYValue + y)
+                        DrawLine(lastXValue + x, lastYValue + y - halfSize, lastXValue + x, lastYValue + y + halfSize)
                     End If
                 End If
             Catch ex As Exception
@@ -1912,18 +1912,13 @@ Namespace SYVEZA
         ''' before NewDrawing throws.
         ''' </summary>
         Public Sub DrawCircle(ByVal centerX As Single, ByVal centerY As Single, ByVal radius As Single) Implements IFtInDraw.DrawCircle
-            Dim xx As Single
-            Dim yy As Single
-
             Try
                 If entryModeValue = EntryModes.FtInRelative Then ' Calculate start point offsets from origin
                     centerX += lastXValue
                     centerY += lastYValue
                 End If
 
-                xx = centerX - radius
-                yy = centerY - radius
-                metafileGraphics.DrawEllipse(Me.drawingPen, xx, yy, radius * 2, radius * 2)
+                metafileGraphics.DrawEllipse(Me.drawingPen, centerX - radius, centerY - radius, radius * 2, radius * 2)
 
                 ' Record last point drawn
                 lastXValue = centerX
@@ -1943,17 +1938,12 @@ Namespace SYVEZA
         ''' height 2 give a 6 x 4 ellipse. The last point becomes the centre.
         ''' </summary>
         Public Sub DrawEllipse(ByVal centerX As Single, ByVal centerY As Single, ByVal width As Single, ByVal height As Single) Implements IFtInDraw.DrawEllipse
-            Dim xx As Single
-            Dim yy As Single
-
             If entryModeValue = EntryModes.FtInRelative Then ' Calculate start point offsets from origin
                 centerX += lastXValue
                 centerY += lastYValue
             End If
 
-            xx = centerX - width
-            yy = centerY - height
-            metafileGraphics.DrawEllipse(Me.drawingPen, xx, yy, width * 2, height * 2)
+            metafileGraphics.DrawEllipse(Me.drawingPen, centerX - width, centerY - height, width * 2, height * 2)
 
             ' Record last point drawn
             lastXValue = centerX
@@ -2009,16 +1999,16 @@ Namespace SYVEZA
         Public Function GetPointPolar(ByVal angleInDegrees As Single, ByVal distance As Single) As PointF Implements IFtInDraw.GetPointPolar
             ' Read only: the last point is not changed. Returns (0, 0) when no recording is open.
             Dim x1, y2 As Single
-            Dim Point1 As PointF
+            Dim polarPoint As PointF
 
             Try
                 If Not metafileGraphics Is Nothing Then
 
                     LinearMath.DegreesDistance(angleInDegrees, distance, x1, y2)
 
-                    Point1 = New PointF(lastXValue + x1, lastYValue + y2)
+                    polarPoint = New PointF(lastXValue + x1, lastYValue + y2)
                 End If
-                Return Point1
+                Return polarPoint
             Catch ex As Exception
                 Throw ex
             End Try
@@ -2573,7 +2563,7 @@ Namespace SYVEZA
             ' TextSettings. TextOffset is zeroed, so only the offsets the callers have already
             ' built into insertionPoint apply. Exceptions from drawing are swallowed, so the
             ' restore always runs and a failed text leaves the rest of the dimension in place.
-            Dim workingEntryMode = Me.EntryMode
+            Dim savedEntryMode = Me.EntryMode
 
             Me.EntryMode = EntryModes.FtInAbsolute
 
@@ -2596,14 +2586,11 @@ Namespace SYVEZA
 
             ' Restore the text settings back to the user requested values for text drawing
             CType(Me.TextSettings, TextSettings).RestorePrivate()
-            Me.EntryMode = workingEntryMode
+            Me.EntryMode = savedEntryMode
         End Sub
 
         Public Sub DrawLeader(ByVal startPoint As PointF, ByVal deltaX As Single, ByVal deltaY As Single, ByVal shoulderLength As Single, ByVal text As String) Implements IFtInDraw.DrawLeader
-            Dim endpPoint As PointF
-
-            endpPoint = New PointF(startPoint.X + deltaX, startPoint.Y + deltaY)
-            DrawLeader(startPoint, endpPoint, shoulderLength, text)
+            DrawLeader(startPoint, New PointF(startPoint.X + deltaX, startPoint.Y + deltaY), shoulderLength, text)
         End Sub
 
         ''' <summary>
@@ -2677,10 +2664,7 @@ Namespace SYVEZA
         End Sub
 
         Public Sub DrawLeaderVertical(ByVal startPoint As PointF, ByVal deltaX As Single, ByVal deltaY As Single, ByVal shoulderLength As Single, ByVal text As String) Implements IFtInDraw.DrawLeaderVertical
-            Dim endpPoint As PointF
-
-            endpPoint = New PointF(startPoint.X + deltaX, startPoint.Y + deltaY)
-            DrawLeaderVertical(startPoint, endpPoint, shoulderLength, text)
+            DrawLeaderVertical(startPoint, New PointF(startPoint.X + deltaX, startPoint.Y + deltaY), shoulderLength, text)
         End Sub
 
         ''' <summary>
@@ -2747,22 +2731,22 @@ Namespace SYVEZA
 
                 ' Move pen to text insertion point and write text
                 Me.EntryMode = EntryModes.FtInAbsolute
-                Dim rotatedText As Single
+                Dim textRotation As Single
                 If shoulderPoint.X > startPoint.X Then
                     If shoulderLength > 0 Then
-                        rotatedText = 90
+                        textRotation = 90
                     Else
-                        rotatedText = -90
+                        textRotation = -90
                     End If
                 Else
-                    rotatedText = 90
+                    textRotation = 90
 
                 End If
                 ' The text is moved across the tail by half the ascent-descent difference, on the
                 ' side given by the turn. It is moved along the tail by TextOffset away from the
                 ' tail end.
-                Me.textPoint = New PointF(Me.LastPoint.X + (Me.GetTextAscent(Me.TextSettings.Font) - Me.GetTextDescent(Me.TextSettings.Font)) / 2 * (If(rotatedText = 90, 1, -1)), Me.LastPoint.Y - (Me.TextSettings.TextOffset * (If(shoulderLength < 0, 1, -1))))
-                Me.DrawDimensionText(text, Me.textPoint, rotatedText, If(shoulderLength > 0, StringAlignment.Near, StringAlignment.Far))
+                Me.textPoint = New PointF(Me.LastPoint.X + (Me.GetTextAscent(Me.TextSettings.Font) - Me.GetTextDescent(Me.TextSettings.Font)) / 2 * (If(textRotation = 90, 1, -1)), Me.LastPoint.Y - (Me.TextSettings.TextOffset * (If(shoulderLength < 0, 1, -1))))
+                Me.DrawDimensionText(text, Me.textPoint, textRotation, If(shoulderLength > 0, StringAlignment.Near, StringAlignment.Far))
 
                 Me.LastPoint = startPoint ' save the starting point of the leader
 
@@ -2945,14 +2929,14 @@ Namespace SYVEZA
                 Me.ext2Offset = Me.ext1Offset
             Else
                 ' Calculate the perpendicular distance between the measured line and the point on the dimension line
-                Dim pointCurrentSquared = CSng(Math.Sqrt((pointOnDimLine.X - startPoint.X + Me.extOffset.X) ^ 2 + (pointOnDimLine.Y - startPoint.Y + Me.extOffset.Y) ^ 2))
+                Dim pointDistance = CSng(Math.Sqrt((pointOnDimLine.X - startPoint.X + Me.extOffset.X) ^ 2 + (pointOnDimLine.Y - startPoint.Y + Me.extOffset.Y) ^ 2))
                 ' The distance from the start to pointOnDimLine, times the sine of its angle to
                 ' the measured line, is the perpendicular distance to the dimension line. Example
                 ' with a zero extOffset: start (0, 0), end (10, 0) and point (5, 3) give sqrt(34)
                 ' = 5.83 and Atan(0.6) = 0.540 rad, so 5.83 x 0.514 = 3.0. Atan cannot tell the
                 ' side, so only the size is taken; extAngle already points to dimSide.
                 Dim radIncident = CSng(Math.Atan((startPoint.Y - pointOnDimLine.Y) / (startPoint.X - pointOnDimLine.X))) - CSng(Me.dimAngle * LinearMath.DegToRad)
-                Dim py = CSng(Math.Abs(pointCurrentSquared * Math.Sin(radIncident)))
+                Dim py = CSng(Math.Abs(pointDistance * Math.Sin(radIncident)))
 
                 Me.ext1Offset = LinearMath.DegreesDistance(Me.extAngle, py)
                 Me.ext2Offset = Me.ext1Offset
@@ -3674,7 +3658,7 @@ Namespace SYVEZA
             End If
 
             ' Calculate the rotation angle for the offset point relative to the incident angle of the dimension line
-            Dim pointSquared As Single
+            Dim pointDistance As Single
             Dim radIncident As Single
             Dim py As Single
 
@@ -3689,11 +3673,11 @@ Namespace SYVEZA
                 Me.ext2Offset = Me.ext1Offset
             Else
                 ' Calculate the perpendicular distance between the measured line and the direction point
-                pointSquared = CSng(Math.Sqrt((dimLineDirection.X - point1.X + Me.extOffset.X) ^ 2 + (dimLineDirection.Y - point1.Y + Me.extOffset.Y) ^ 2))
+                pointDistance = CSng(Math.Sqrt((dimLineDirection.X - point1.X + Me.extOffset.X) ^ 2 + (dimLineDirection.Y - point1.Y + Me.extOffset.Y) ^ 2))
                 ' The same perpendicular-distance construction as in the aligned dimension. It
                 ' uses the plain X and Y of dimLineDirection against the converted point1.
                 radIncident = CSng(Math.Atan((point1.Y - dimLineDirection.Y) / (point1.X - dimLineDirection.X))) - CSng(Me.dimAngle * LinearMath.DegToRad)
-                py = CSng(pointSquared * Math.Sin(radIncident))
+                py = CSng(pointDistance * Math.Sin(radIncident))
                 Me.ext1Offset = LinearMath.DegreesDistance(Me.extAngle, py)
                 Me.ext2Offset = Me.ext1Offset
             End If
