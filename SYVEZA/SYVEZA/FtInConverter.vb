@@ -80,8 +80,7 @@ Public Class FtInConverter
 
     Public Property DecimalPlaces() As Integer
         Get
-            Dim returnValue As Integer = Me._DecimalPlaces
-            Return returnValue
+            Return Me._DecimalPlaces
         End Get
         Set(ByVal Value As Integer)
             Me._DecimalPlaces = Value
@@ -99,8 +98,7 @@ Public Class FtInConverter
 
     Public Property FractionalAccuracy() As Denominators
         Get
-            Dim returnValue As Denominators = Me._FractionalAccuracy
-            Return returnValue
+            Return Me._FractionalAccuracy
         End Get
         Set(ByVal Value As Denominators)
             Me._FractionalAccuracy = Value
@@ -193,7 +191,7 @@ Public Class FtInConverter
 
         Dim ptrV1 As Integer
         Dim dashString As String = "-"
-        Dim negString As Boolean = False
+        Dim isNegative As Boolean = False
 
         Dim ftUnits As String = String.Empty
         Dim inUnits As String = String.Empty
@@ -204,7 +202,7 @@ Public Class FtInConverter
 
         'Accounts for negative numbers
         If value < 0 Then
-            negString = True
+            isNegative = True
             value = Math.Abs(value)
         End If
 
@@ -269,8 +267,7 @@ Public Class FtInConverter
                     parsedString = Format(ptrFt, "") & ftUnits & dashString & Format(ptrIn + ptrDec, decPlacesString) & inUnits
                 End If
             Case FtInUnits.FractionalInches, FtInUnits.FractionalFeetInches
-                Dim returnValue3 As String = String.Empty
-                Dim fractionAim As Denominators = fractionalAccuracy
+                Dim fractionText As String = String.Empty
                 If displayUnits = FtInUnits.FractionalFeetInches Then
                     ' FractionalInches keeps all whole inches, so 30.5 shows "30 1/2 Inches".
                     ptrFt = CType(Fix(value / 12), Integer)
@@ -278,12 +275,12 @@ Public Class FtInConverter
                     ptrFt = 0
                 End If
                 ptrIn = CType(Int(value - (ptrFt * 12)), Integer)
-                ptrDec = CType(value - (ptrFt * 12) - ptrIn, Single)
-                ptrV1 = RoundHalfUp(CDbl(ptrDec * fractionAim))
+                ptrDec = value - (ptrFt * 12) - ptrIn
+                ptrV1 = RoundHalfUp(ptrDec * fractionalAccuracy)
 
                 ' The fraction rounded up to a whole inch. For 3.97 in sixteenths, 0.97 * 16 =
                 ' 15.52 rounds to 16, so the result is 4 inches with no fraction.
-                If ptrV1 = CInt(fractionAim) Then
+                If ptrV1 = CInt(fractionalAccuracy) Then
                     ptrIn = ptrIn + 1
                     ' Only the feet-inches form carries into feet. 11.99 in sixteenths becomes "1
                     ' Feet-0 Inches", while FractionalInches shows "12 Inches".
@@ -293,36 +290,36 @@ Public Class FtInConverter
                     End If
                     ptrDec = 0
                     ptrV1 = 0
-                    returnValue3 = String.Empty
+                    fractionText = String.Empty
                 ElseIf ptrV1 = 0 Then
                     ptrDec = 0
-                    returnValue3 = String.Empty
+                    fractionText = String.Empty
                 Else
                     'Reduces the fraction (eg. 8\16 = 4\8 = 2\4 = 1\2)
                     Dim numerator As Double = ptrV1
-                    Dim denominatorDbl As Double = CInt(fractionAim)
+                    Dim denominatorDbl As Double = CInt(fractionalAccuracy)
                     ' Halves both parts while both are even. Denominators are powers of two, so
                     ' 8/16 reduces to 1/2 and 6/16 to 3/8.
                     While (numerator Mod 2 = 0 And denominatorDbl Mod 2 = 0 And denominatorDbl Mod 2 Mod 2 = 0)
                         numerator = numerator / 2
                         denominatorDbl = denominatorDbl / 2
                     End While
-                    returnValue3 = CStr(numerator) & "/" & CStr(denominatorDbl)
+                    fractionText = CStr(numerator) & "/" & CStr(denominatorDbl)
                 End If
 
                 'Checks whether we have feet or not.
                 If ptrFt = 0 Then
                     If ptrIn <> 0 Then
                         ' ptrDec is cleared whenever the fraction rounded away, so a non-zero
-                        ' value here means returnValue3 holds a fraction.
+                        ' value here means fractionText holds a fraction.
                         If ptrDec <> 0 Then
-                            parsedString = CStr(ptrIn) & " " & returnValue3 & inUnits
+                            parsedString = CStr(ptrIn) & " " & fractionText & inUnits
                         Else
                             parsedString = CStr(ptrIn) & inUnits
                         End If
                     Else
                         If ptrDec <> 0 Then
-                            parsedString = returnValue3 & inUnits
+                            parsedString = fractionText & inUnits
                         Else
                             ' Zero shows as "0" with the inch unit, never as an empty string.
                             parsedString = "0" & inUnits
@@ -330,7 +327,7 @@ Public Class FtInConverter
                     End If
                 Else
                     If ptrDec <> 0 Then
-                        parsedString = CStr(ptrFt) & ftUnits & dashString & CStr(ptrIn) & " " & returnValue3 & inUnits
+                        parsedString = CStr(ptrFt) & ftUnits & dashString & CStr(ptrIn) & " " & fractionText & inUnits
                     Else
                         parsedString = CStr(ptrFt) & ftUnits & dashString & CStr(ptrIn) & inUnits
                     End If
@@ -392,7 +389,7 @@ Public Class FtInConverter
             Case FtInUnits.CubicInches
                 parsedString = FormatCubic(value, decimalPlaces)
         End Select
-        If negString Then
+        If isNegative Then
             'Adds negative sign in front
             parsedString = "-" & parsedString
         End If
@@ -405,39 +402,39 @@ Public Class FtInConverter
     Private Shared Function FormatSquare(ByVal a As Single, ByVal decPoints As Integer) As String
         'Returns value in square feet or square inches
         If a >= 144 Then
-            Return FormatDecimals(CDbl(a / 144), decPoints) & " Square Feet"
+            Return FormatDecimals(a / 144, decPoints) & " Square Feet"
         Else
-            Return FormatDecimals(CDbl(a), decPoints) & " Square Inches"
+            Return FormatDecimals(a, decPoints) & " Square Inches"
         End If
     End Function
 
     Private Shared Function FormatSquareInches(ByVal a As Single, ByVal decPoints As Integer) As String
         'Returns value in square inches
-        Return FormatDecimals(CDbl(a), decPoints) & " Square Inches"
+        Return FormatDecimals(a, decPoints) & " Square Inches"
     End Function
 
     Private Shared Function FormatSquareFeet(ByVal a As Single, ByVal decPoints As Integer) As String
         'Returns value in square feet
-        Return FormatDecimals(CDbl(a / 144), decPoints) & " Square Feet"
+        Return FormatDecimals(a / 144, decPoints) & " Square Feet"
     End Function
 
     Private Shared Function FormatCubic(ByVal a As Single, ByVal decPoints As Integer) As String
         ' 1728 cubic inches make a cubic foot.
         If a >= 1728 Then
-            Return FormatDecimals(CDbl(a / 1728), decPoints) & " Cubic Feet"
+            Return FormatDecimals(a / 1728, decPoints) & " Cubic Feet"
         Else
-            Return FormatDecimals(CDbl(a), decPoints) & " Cubic Inches"
+            Return FormatDecimals(a, decPoints) & " Cubic Inches"
         End If
     End Function
 
     Private Shared Function FormatCubicInches(ByVal a As Single, ByVal decPoints As Integer) As String
         'Returns value in cubic inches
-        Return FormatDecimals(CDbl(a), decPoints) & " Cubic Inches"
+        Return FormatDecimals(a, decPoints) & " Cubic Inches"
     End Function
 
     Private Shared Function FormatCubicFeet(ByVal a As Single, ByVal decPoints As Integer) As String
         'Returns value in cubic feet
-        Return FormatDecimals(CDbl(a / 1728), decPoints) & " Cubic Feet"
+        Return FormatDecimals(a / 1728, decPoints) & " Cubic Feet"
     End Function
 #End Region
 
@@ -455,11 +452,11 @@ Public Class FtInConverter
         On Error Resume Next
 
         'Local variables
-        Dim lenOfString, posOfChar, charSize, charLoc As Integer
+        Dim lenOfString, posOfChar, dashPos, charLoc As Integer
         Dim numberStr, dispNum1, inchFractionDisplay As String
         Dim feetNumber, inNumber As Double
         Dim numerator As String
-        Dim dispNum1Sng, dispNum2Sng As Decimal
+        Dim numeratorValue, denominatorValue As Decimal
 
         'Initialize all variables
         Dim negNum As Integer = 1
@@ -500,18 +497,18 @@ Public Class FtInConverter
         lenOfString = Len(inchFractionDisplay)
 
         'Eliminates a leading separator
-        charSize = InStr(inchFractionDisplay, "-")
+        dashPos = InStr(inchFractionDisplay, "-")
         ' A dash right after the feet part is dropped, but a lone "-" is kept.
-        If charSize = 1 And lenOfString > 1 Then inchFractionDisplay = Right(inchFractionDisplay, lenOfString - charSize)
+        If dashPos = 1 And lenOfString > 1 Then inchFractionDisplay = Right(inchFractionDisplay, lenOfString - dashPos)
 
         'Removes all possible dash separators and replaces with a space
         inchFractionDisplay = LTrim(inchFractionDisplay)
 
         ' Remaining dashes become spaces, so "6-1/2" reads as "6 1/2".
-        Do Until charSize = 0
-            charSize = InStr(inchFractionDisplay, "-")
-            If charSize <> 0 Then
-                Mid(inchFractionDisplay, charSize, 1) = " "
+        Do Until dashPos = 0
+            dashPos = InStr(inchFractionDisplay, "-")
+            If dashPos <> 0 Then
+                Mid(inchFractionDisplay, dashPos, 1) = " "
             End If
         Loop
 
@@ -561,10 +558,10 @@ Public Class FtInConverter
             denominator = "1"
         End If
 
-        dispNum1Sng = CType(numerator, Decimal)
-        dispNum2Sng = CType(denominator, Decimal)
+        numeratorValue = CType(numerator, Decimal)
+        denominatorValue = CType(denominator, Decimal)
         ' A zero denominator throws and the line is skipped, leaving fractionalReturn at 0.
-        Dim fractionalReturn As Double = CType(dispNum1Sng / dispNum2Sng, Double)
+        Dim fractionalReturn As Double = CType(numeratorValue / denominatorValue, Double)
 
         If negNum = -1 Then
             ParseFtInchString = (CType(feetNumber + inNumber + fractionalReturn, Single)) * -1
