@@ -76,12 +76,11 @@ Public Class FtInListBox
         End Sub
 
         Public Sub Insert(index As Integer, item As FtInListItem)
-            Dim winInsertIndex As Integer = mListFtInListBox.ListBoxWinInsert(index, item)
+            mListFtInListBox.ListBoxWinInsert(index, item)
         End Sub
 
         Public Overloads Function Add(item As FtInListItem) As Integer
-            Dim winAddIndex As Integer = mListFtInListBox.ListBoxWinInsert(Me.Count, item)
-            Return winAddIndex
+            Return mListFtInListBox.ListBoxWinInsert(Me.Count, item)
         End Function
 
         ''' <summary>
@@ -95,7 +94,7 @@ Public Class FtInListBox
 
             While e.MoveNext()
                 cur = e.Current
-                Dim winAddRangeIndex As Integer = mListFtInListBox.ListBoxWinInsert(Me.Count, cur)
+                mListFtInListBox.ListBoxWinInsert(Me.Count, cur)
             End While
 
         End Sub
@@ -180,7 +179,7 @@ Public Class FtInListBox
                 MyBase.Items.Clear()
 
                 For Each cur As FtInListItem In entries
-                    Dim addIndex As Integer = MyBase.Items.Add(cur)
+                    MyBase.Items.Add(cur)
                 Next
 
             End If
@@ -222,17 +221,17 @@ Public Class FtInListBox
             If pe.Index >= 0 Then
                 If pe.Index < MyBase.Items.Count Then
                     Dim _item As FtInListItem = CType(MyBase.Items(pe.Index), FtInListItem)
-                    Dim INTXX As Integer = 2
+                    Dim textInset As Integer = 2
                     ' With a 2-pixel inset and a row whose Right is 200, a 50-wide text is drawn
                     ' at x = 148.
                     If ListAlignment = HorizontalAlignment.Right Then
                         Dim sz As SizeF = pe.Graphics.MeasureString(_item.Text, Me.Font, Me.Width)
-                        pe.Graphics.DrawString(_item.Text, Me.Font, textBrush, dRect.Right - sz.Width - INTXX, dRect.Top)
+                        pe.Graphics.DrawString(_item.Text, Me.Font, textBrush, dRect.Right - sz.Width - textInset, dRect.Top)
                     ElseIf ListAlignment = HorizontalAlignment.Left Then
-                        pe.Graphics.DrawString(_item.Text, Me.Font, textBrush, dRect.Left + INTXX, dRect.Top)
+                        pe.Graphics.DrawString(_item.Text, Me.Font, textBrush, dRect.Left + textInset, dRect.Top)
                     ElseIf ListAlignment = HorizontalAlignment.Center Then
                         Dim sz As SizeF = pe.Graphics.MeasureString(_item.Text, Me.Font, Me.Width)
-                        pe.Graphics.DrawString(_item.Text, Me.Font, textBrush, CSng(dRect.Left + (CDbl(Me.Width) / CDbl(2)) - (sz.Width / CSng(2))), dRect.Top)
+                        pe.Graphics.DrawString(_item.Text, Me.Font, textBrush, CSng(dRect.Left + Me.Width / 2 - sz.Width / 2), dRect.Top)
                     End If
                 End If
             End If
@@ -253,8 +252,7 @@ Public Class FtInListBox
     Public Shadows Property SelectedItem() As FtInListItem
         Get
             If SelectedIndex > -1 Then
-                Dim LBindex As Integer = SelectedIndex
-                Return ListBoxWinItem(LBindex)
+                Return ListBoxWinItem(SelectedIndex)
             Else
                 Return Nothing
             End If

@@ -331,9 +331,9 @@ Public NotInheritable Class LinearMath
         ' These are vector lengths. If either segment has zero length, the division becomes 0/0
         ' and the result is NaN. The result is the unsigned angle between the two directions,
         ' 0-180.
-        Dim Th1 As Double = Math.Sqrt(dx1 * dx1 + dy1 * dy1)
-        Dim Th2 As Double = Math.Sqrt(dx2 * dx2 + dy2 * dy2)
-        Dim Theta As Double = Math.Acos((dx1 * dx2 + dy1 * dy2) / (Th1 * Th2))
+        Dim length1 As Double = Math.Sqrt(dx1 * dx1 + dy1 * dy1)
+        Dim length2 As Double = Math.Sqrt(dx2 * dx2 + dy2 * dy2)
+        Dim Theta As Double = Math.Acos((dx1 * dx2 + dy1 * dy2) / (length1 * length2))
         Return CSng(Theta * 180 / Math.PI)
     End Function
 
@@ -373,15 +373,15 @@ Public NotInheritable Class LinearMath
             Return New PointF()
         End If
 
-        Dim ua As Double = ((line2Start.Y - line1Start.Y)*dXa*dXb + dYa* dXb*line1Start.X - dYb* dXa*line2Start.X)/(dYa* dXb - dYb* dXa)
-        Dim x As Double
+        Dim x As Double = ((line2Start.Y - line1Start.Y)*dXa*dXb + dYa* dXb*line1Start.X - dYb* dXa*line2Start.X)/(dYa* dXb - dYb* dXa)
+        Dim y As Double
         If dXa = 0 Then
-            x = line2Start.Y + dYb / dXb * (ua - line2Start.X)
+            y = line2Start.Y + dYb / dXb * (x - line2Start.X)
         Else
-            x = line1Start.Y + dYa / dXa * (ua - line1Start.X)
+            y = line1Start.Y + dYa / dXa * (x - line1Start.X)
         End If
 
-        Return New PointF(CSng(ua), CSng(x))
+        Return New PointF(CSng(x), CSng(y))
     End Function
 
     ''' <summary>
@@ -534,9 +534,7 @@ Public NotInheritable Class LinearMath
         Dim ACx As Double = Cx - Bx
         Dim ACy As Double = Cy - By
 
-        Dim cross As Single = CSng(ABx*ACy - ABy*ACx)
-
-        Return cross
+        Return CSng(ABx*ACy - ABy*ACx)
     End Function
 
     '****************************************************************************
@@ -552,9 +550,7 @@ Public NotInheritable Class LinearMath
         Dim BCx As Double = Cx - Bx
         Dim BCy As Double = Cy - By
 
-        Dim dot_product As Single = CSng(ABx*BCx + ABy*BCy)
-
-        Return dot_product
+        Return CSng(ABx*BCx + ABy*BCy)
     End Function
 
     Public Shared Function GetAngleFromThreePoints(Ax As Single, Ay As Single, Bx As Single, By As Single, Cx As Single,

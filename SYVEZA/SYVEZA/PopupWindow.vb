@@ -30,7 +30,7 @@ Public Class PopupWindow
         Me.MaximumSize = New Size(content.Size.Width - 1, content.Size.Height)
         Me.Size = New Size(content.Size.Width, content.Size.Height)
         content.Location = Point.Empty
-        Dim nbr As Integer = Items.Add(host)
+        Items.Add(host)
     End Sub
 
     Dim host As ToolStripControlHost
@@ -47,7 +47,7 @@ Public Class PopupWindow
         ' Set before the base call raises Opened, so handlers already see IsOpen as true.
         _IsOpen = True
         ' Keyboard input goes to the hosted control as soon as the popup shows.
-        Dim f As Boolean = content.Focus()
+        content.Focus()
         MyBase.OnOpened(e)
     End Sub
 
