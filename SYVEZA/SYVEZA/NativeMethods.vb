@@ -1,6 +1,6 @@
 Imports System.Security
 
-Namespace App.Streams
+Namespace SYVEZA
 <SuppressUnmanagedCodeSecurity()>
 Friend NotInheritable Class NativeMethods
     Private Sub New()
