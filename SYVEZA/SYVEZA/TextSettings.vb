@@ -29,7 +29,7 @@ Public Class TextSettings
         Units = GraphicsUnit.Inch
 
         _brush = New SolidBrush(Color.Black)
-        _font = New Font("Lucacaxti", 1.0F, FontStyle.Regular, GraphicsUnit.Inch)
+        _font = New Font("Microsoft Sans Serif", 1.0F, FontStyle.Regular, GraphicsUnit.Inch)
     End Sub
 
     Public Property Rotation As Single Implements ITextSettings.Rotation
