@@ -948,7 +948,7 @@ Namespace SYVEZA
         ''' </summary>
         Private Sub AddDimension(ByVal startPoint As PointF, ByVal endPoint As PointF, ByVal pointOnDimLine As PointF, ByVal rotation As Single?, ByVal text As String)
             Dim normal = LinearMath.DegreesDistance(If(rotation, LinearMath.AngleOfLine(startPoint, endPoint)) + 90, 1)
-            Dim across = Function(p As PointF) CSng((pointOnDimLine.X - p.X) * normal.X + (pointOnDimLine.Y - p.Y) * normal.Y)
+            Dim across = Function(p As PointF) (pointOnDimLine.X - p.X) * normal.X + (pointOnDimLine.Y - p.Y) * normal.Y
             LastDimPoint1 = New PointF(startPoint.X + normal.X * across(startPoint), startPoint.Y + normal.Y * across(startPoint))
             LastDimPoint2 = New PointF(endPoint.X + normal.X * across(endPoint), endPoint.Y + normal.Y * across(endPoint))
 

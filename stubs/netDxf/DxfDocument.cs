@@ -80,7 +80,7 @@ namespace netDxf
         public void Table(string name, int count) => Pair(0, "TABLE").Pair(2, name).Pair(70, count);
 
         /// <summary>Starts an entity on layer 0.</summary>
-        public DxfWriter Entity(string type, AciColor color) => Pair(0, type).Pair(8, "0").Pair(62, (int)color.Index);
+        public DxfWriter Entity(string type, AciColor color) => Pair(0, type).Pair(8, "0").Pair(62, color.Index);
 
         public DxfWriter Point(int code, Vector2 p) => Pair(code, p.X).Pair(code + 10, p.Y).Pair(code + 20, 0.0);
 
