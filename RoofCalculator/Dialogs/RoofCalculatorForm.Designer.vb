@@ -176,7 +176,7 @@ Partial Class RoofCalculatorForm
         Me.LabelNumberOfSides = New System.Windows.Forms.Label()
         Me.ComboBoxNumberOfSides = New System.Windows.Forms.ComboBox()
         Me.LabelGambrelType = New System.Windows.Forms.Label()
-        Me.ComboBoxGamrelType = New System.Windows.Forms.ComboBox()
+        Me.ComboBoxGambrelType = New System.Windows.Forms.ComboBox()
         Me.LabelJointType = New System.Windows.Forms.Label()
         Me.ComboBoxJointType = New System.Windows.Forms.ComboBox()
         Me.LabelBayAngle = New System.Windows.Forms.Label()
@@ -1049,7 +1049,7 @@ Partial Class RoofCalculatorForm
         Me.TableLayoutPanel1.Controls.Add(Me.LabelNumberOfSides, 0, 1)
         Me.TableLayoutPanel1.Controls.Add(Me.ComboBoxNumberOfSides, 1, 1)
         Me.TableLayoutPanel1.Controls.Add(Me.LabelGambrelType, 0, 2)
-        Me.TableLayoutPanel1.Controls.Add(Me.ComboBoxGamrelType, 1, 2)
+        Me.TableLayoutPanel1.Controls.Add(Me.ComboBoxGambrelType, 1, 2)
         Me.TableLayoutPanel1.Controls.Add(Me.LabelJointType, 0, 3)
         Me.TableLayoutPanel1.Controls.Add(Me.ComboBoxJointType, 1, 3)
         Me.TableLayoutPanel1.Controls.Add(Me.LabelBayAngle, 0, 4)
@@ -1160,11 +1160,11 @@ Partial Class RoofCalculatorForm
         Me.LabelGambrelType.Name = "LabelGambrelType"
         Me.LabelGambrelType.Text = "Gambrel Type"
         '
-        'ComboBoxGamrelType
+        'ComboBoxGambrelType
         '
-        Me.ComboBoxGamrelType.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.ComboBoxGamrelType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ComboBoxGamrelType.Name = "ComboBoxGamrelType"
+        Me.ComboBoxGambrelType.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBoxGambrelType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBoxGambrelType.Name = "ComboBoxGambrelType"
         '
         'LabelJointType
         '
@@ -1758,7 +1758,7 @@ Partial Class RoofCalculatorForm
     Friend WithEvents LabelAltWidth As System.Windows.Forms.Label
     Friend WithEvents CheckBoxAltWidth As System.Windows.Forms.CheckBox
     Friend WithEvents LabelAltFascia As System.Windows.Forms.Label
-    Friend WithEvents ComboBoxGamrelType As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBoxGambrelType As System.Windows.Forms.ComboBox
     Friend WithEvents ComboBoxNumberOfSides As System.Windows.Forms.ComboBox
     Friend WithEvents TabPageControls2 As System.Windows.Forms.TabPage
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage

@@ -214,7 +214,7 @@ Public Class RoofCalculatorForm
         AddHandler CheckBoxRearSeat.CheckedChanged, AddressOf CheckBoxRearSeat_CheckedChanged
         AddHandler CheckBoxRearKneewall.CheckedChanged, AddressOf CheckBoxRearKneewall_CheckedChanged
         AddHandler ComboBoxFasciaType.SelectedIndexChanged, AddressOf ComboBoxFasciaType_SelectedIndexChanged
-        AddHandler ComboBoxGamrelType.SelectedIndexChanged, AddressOf ComboBoxGamrelType_SelectedIndexChanged
+        AddHandler ComboBoxGambrelType.SelectedIndexChanged, AddressOf ComboBoxGambrelType_SelectedIndexChanged
         AddHandler ComboBoxNumberOfSides.SelectedIndexChanged, AddressOf ComboBoxNumberOfSides_SelectedIndexChanged
         AddHandler PictureBox2.ClientSizeChanged, AddressOf PictureBox1_ClientSizeChanged
         AddHandler PictureBox3.ClientSizeChanged, AddressOf PictureBox1_ClientSizeChanged
@@ -389,8 +389,7 @@ Public Class RoofCalculatorForm
     ''' roof of the default width and overhang.
     ''' </summary>
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As EventArgs)
-        Dim index = ToolStripLayout.Items.IndexOf(LabelLastCommon) + 1
-        ToolStripLayout.Items.Insert(index, New ToolStripControlHost(FtInTextLastCommon))
+        ToolStripLayout.Items.Insert(ToolStripLayout.Items.IndexOf(LabelLastCommon) + 1, New ToolStripControlHost(FtInTextLastCommon))
         ToolStripLayout.Items.Insert(ToolStripLayout.Items.IndexOf(LabelLastCommonMinor) + 1, New ToolStripControlHost(FtInTextLastCommonMinor))
         For Each c As CheckBox In {CheckBoxOCFromRidge, CheckBoxOCFromIntersect, CheckBoxIncludeOverhang}
             ' Sized to its text in the tool strip's font (Mono measures the text only with AutoSize on).
@@ -404,7 +403,7 @@ Public Class RoofCalculatorForm
         For sides = 3 To 12
             ComboBoxNumberOfSides.Items.Add(sides)
         Next
-        ComboBoxGamrelType.Items.AddRange([Enum].GetNames(GetType(Roof_Library.GambrelRoof.GambrelType)))
+        ComboBoxGambrelType.Items.AddRange([Enum].GetNames(GetType(Roof_Library.GambrelRoof.GambrelType)))
         ComboBoxJointType.Items.AddRange([Enum].GetNames(GetType(Roof_Library.GambrelRoof.GambrelJointType)))
         ComboBoxHipCorrection.Items.AddRange([Enum].GetNames(GetType(Roof_Library.HipRoof.HipCorrection)))
         ComboBoxFasciaType.Items.AddRange([Enum].GetNames(GetType(Roof_Library.FasciaCut)))
@@ -681,7 +680,7 @@ Public Class RoofCalculatorForm
         CalculateRoof()
     End Sub
 
-    Private Sub ComboBoxGamrelType_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ComboBoxGambrelType_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
         CalculateRoof()
     End Sub
 
@@ -874,7 +873,7 @@ Public Class RoofCalculatorForm
             End With
         ElseIf TypeOf roof Is Roof_Library.GambrelRoof Then
             With DirectCast(roof, Roof_Library.GambrelRoof)
-                .Style = CType(Math.Max(0, ComboBoxGamrelType.SelectedIndex), Roof_Library.GambrelRoof.GambrelType)
+                .Style = CType(Math.Max(0, ComboBoxGambrelType.SelectedIndex), Roof_Library.GambrelRoof.GambrelType)
                 .JointType = CType(Math.Max(0, ComboBoxJointType.SelectedIndex), Roof_Library.GambrelRoof.GambrelJointType)
                 .UpperSlopeLocked = CheckBoxSlope.Checked
                 .LowerSlope = ReadSlope(FtInComboAltSlope, ComboBoxAltSlope)
@@ -988,7 +987,7 @@ Public Class RoofCalculatorForm
             End With
         ElseIf TypeOf roof Is Roof_Library.GambrelRoof Then
             With DirectCast(roof, Roof_Library.GambrelRoof)
-                ComboBoxGamrelType.SelectedIndex = .Style
+                ComboBoxGambrelType.SelectedIndex = .Style
                 ComboBoxJointType.SelectedIndex = .JointType
                 CheckBoxSlope.Checked = .UpperSlopeLocked
                 FillSlope(.LowerSlope, FtInComboAltSlope, ComboBoxAltSlope)
@@ -1191,7 +1190,7 @@ Public Class RoofCalculatorForm
 
     ''' <summary>
     ''' Draws the visible tab into its picture box. Drawing errors go to the status bar (under Mono
-    ''' the recorded drawing cannot be played, see DESIGN.md section 2).
+    ''' the recorded drawing cannot be played).
     ''' </summary>
     Private Sub DrawVisibleTab()
         Dim box = VisiblePictureBox()

@@ -64,9 +64,9 @@ Partial Class DXFSaveDialogControl
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.ComboBox1)
-        Me.FileDlgDefaultViewMode = CType(28712, Win32Types.FolderViewMode)
-        Me.FileDlgStartLocation = CType(1, FileDialogExtenders.AddonWindowLocation)
-        Me.FileDlgType = CType(0, Win32Types.FileDialogType)
+        Me.FileDlgDefaultViewMode = Win32Types.FolderViewMode.[Default]
+        Me.FileDlgStartLocation = FileDialogExtenders.AddonWindowLocation.Right
+        Me.FileDlgType = Win32Types.FileDialogType.SaveDlg
         Me.Name = "DXFSaveDialogControl"
         Me.Size = New System.Drawing.Size(446, 33)
         Me.ResumeLayout(False)

@@ -42,21 +42,21 @@ Public Class DXFSaveDialogControl
     Private Sub OnControlLoad(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         If Units = Drawing.GraphicsUnit.Inch Then
             ComboBox1.Items.Add(New ListItem("1/16", 192))
-            Dim defInd = ComboBox1.Items.Add(New ListItem("1/8", 96))
+            ComboBox1.Items.Add(New ListItem("1/8", 96))
             ComboBox1.Items.Add(New ListItem("1/4", 48))
-            Dim hDef = ComboBox1.Items.Add(New ListItem("1/2", 24))
-            Dim qDef = ComboBox1.Items.Add(New ListItem("3/4", 16))
-            Dim pDef = ComboBox1.Items.Add(New ListItem("1", 12))
-            Dim oDef = ComboBox1.Items.Add(New ListItem("1 1/2", 8))
+            ComboBox1.Items.Add(New ListItem("1/2", 24))
+            ComboBox1.Items.Add(New ListItem("3/4", 16))
+            ComboBox1.Items.Add(New ListItem("1", 12))
+            ComboBox1.Items.Add(New ListItem("1 1/2", 8))
         ElseIf Units = Drawing.GraphicsUnit.Millimeter Then
-            Dim mDef = ComboBox1.Items.Add(New ListItem("5", 5))
+            ComboBox1.Items.Add(New ListItem("5", 5))
             ComboBox1.Items.Add(New ListItem("10", 10))
             ComboBox1.Items.Add(New ListItem("20", 20))
-            Dim fourthIndex = ComboBox1.Items.Add(New ListItem("40", 40))
-            Dim halfIndex = ComboBox1.Items.Add(New ListItem("50", 50))
-            Dim dQIndex = ComboBox1.Items.Add(New ListItem("75", 75))
+            ComboBox1.Items.Add(New ListItem("40", 40))
+            ComboBox1.Items.Add(New ListItem("50", 50))
+            ComboBox1.Items.Add(New ListItem("75", 75))
             ComboBox1.Items.Add(New ListItem("100", 100))
-            Dim dHIndex = ComboBox1.Items.Add(New ListItem("125", 125))
+            ComboBox1.Items.Add(New ListItem("125", 125))
             ComboBox1.Items.Add(New ListItem("150", 150))
             ComboBox1.Items.Add(New ListItem("200", 200))
         End If
@@ -73,7 +73,7 @@ Public Class DXFSaveDialogControl
     Private Sub OnClosingDialog(ByVal sender As Object, ByVal e As CancelEventArgs) Handles MyBase.EventClosingDialog
     End Sub
 
-    Private Sub OnContolHelpRequested(ByVal sender As Object, ByVal e As HelpEventArgs) Handles Me.HelpRequested
+    Private Sub OnControlHelpRequested(ByVal sender As Object, ByVal e As HelpEventArgs) Handles Me.HelpRequested
     End Sub
 
     Private Sub OnComboboxChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBox1.SelectionChangeCommitted
