@@ -99,18 +99,18 @@ Public Class BayRoof
     ''' projection, the centre ledger and the overhang dimensioned.
     ''' </summary>
     Public Overrides Sub DrawDesign(g As SYVEZA.IFtInDraw)
-        Dim f2 = Width / 2, p = Projection, o = Overhang, tl = Ledger.Thickness
+        Dim half = Width / 2, p = Projection, o = Overhang, tl = Ledger.Thickness
         Dim alpha = BayAngle * Math.PI / 180, a = alpha / 2
-        Dim foot = CSng(f2 + p / Math.Tan(alpha))
-        Dim top = CSng(f2 - p * Math.Tan(a))
-        Dim eaveX = CSng(f2 + o * Math.Tan(a)), eaveFoot = CSng(eaveX + (p + o) / Math.Tan(alpha))
-        Dim xb = eaveFoot + f2 / 2
+        Dim foot = CSng(half + p / Math.Tan(alpha))
+        Dim top = CSng(half - p * Math.Tan(a))
+        Dim eaveX = CSng(half + o * Math.Tan(a)), eaveFoot = CSng(eaveX + (p + o) / Math.Tan(alpha))
+        Dim xb = eaveFoot + half / 2
         Dim h = Math.Max(2 * xb, p + o) / 60
         MemberProperties.SetDrawingSizes(g, h)
         g.DrawLine(-xb, 0, xb, 0)
         DrawBreak(g, New PointF(-xb, -p - o), New PointF(-xb, p / 2), h)
         DrawBreak(g, New PointF(xb, -p - o), New PointF(xb, p / 2), h)
-        DrawPath(g, False, New PointF(-foot, 0), New PointF(-f2, -p), New PointF(f2, -p), New PointF(foot, 0))
+        DrawPath(g, False, New PointF(-foot, 0), New PointF(-half, -p), New PointF(half, -p), New PointF(foot, 0))
         DrawEaves(g, New PointF(-eaveFoot, 0), New PointF(-eaveX, -p - o), New PointF(eaveX, -p - o), New PointF(eaveFoot, 0))
         g.DrawLine(-eaveX, -p - o, -top, 0)
         g.DrawLine(eaveX, -p - o, top, 0)
@@ -118,10 +118,10 @@ Public Class BayRoof
         g.DrawRectangle(-foot, -tl, foot - top, tl)
         g.DrawRectangle(top, -tl, foot - top, tl)
         g.DrawLine(0, -p - o, 0, -tl)
-        g.DrawDimensionHorizontal(New PointF(-f2, -p), New PointF(f2, -p), New PointF(0, -p - o - 3 * h))
+        g.DrawDimensionHorizontal(New PointF(-half, -p), New PointF(half, -p), New PointF(0, -p - o - 3 * h))
         g.DrawDimensionHorizontal(New PointF(-top, 0), New PointF(top, 0), New PointF(0, 3 * h))
-        g.DrawDimensionVertical(New PointF(f2, -p), New PointF(foot, 0), New PointF(eaveFoot + 3 * h, 0))
-        g.DrawDimensionVertical(New PointF(-f2, -p - o), New PointF(-f2, -p), New PointF(-eaveFoot - 3 * h, 0))
+        g.DrawDimensionVertical(New PointF(half, -p), New PointF(foot, 0), New PointF(eaveFoot + 3 * h, 0))
+        g.DrawDimensionVertical(New PointF(-half, -p - o), New PointF(-half, -p), New PointF(-eaveFoot - 3 * h, 0))
         g.DrawText("Bay Roof   " & Slope.ToString() & ", bay angle " & BayAngle.ToString("0.##") & "°, top " &
                    g.FTInConverter.FormatForDisplay(RidgeHeight) & " above the plate", -xb, p / 2 + 6 * h)
     End Sub

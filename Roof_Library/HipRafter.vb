@@ -56,11 +56,11 @@ Public Class HipRafter
         Me.Run = run
         Me.OverhangRun = overhangRun
         Me.TailCut = tailCut
-        Dim hipEnd = If(dropSlopeHipEnd, dropSlope), cosHip = Math.Cos(Math.Atan(slope.Tangent))
-        Me.DropSlope = Math.Max(dropSlope, hipEnd)
+        Dim hipEndDropSlope = If(dropSlopeHipEnd, dropSlope), cosHip = Math.Cos(Math.Atan(slope.Tangent))
+        Me.DropSlope = Math.Max(dropSlope, hipEndDropSlope)
         Drop = Lumber.Thickness / 2 * Me.DropSlope
         BackingAngle = CSng(Math.Atan(dropSlope * cosHip) * 180 / Math.PI)
-        BackingAngleHipEnd = CSng(Math.Atan(hipEnd * cosHip) * 180 / Math.PI)
+        BackingAngleHipEnd = CSng(Math.Atan(hipEndDropSlope * cosHip) * 180 / Math.PI)
         HeelLocked = True
         Heel = If(Correction = HipRoof.HipCorrection.Drop, commonHeel - Drop, commonHeel)
         Calculate()
