@@ -1,5 +1,5 @@
 ''' <summary>
-''' Recording a drawing with FtInDraw (extents and bounds; Mono cannot play it back, see DESIGN.md)
+''' Recording a drawing with FtInDraw (extents and bounds; Mono cannot play it back)
 ''' and the line maths in LinearMath that the drawings rest on.
 ''' </summary>
 Public Class DrawingTests

@@ -54,7 +54,7 @@ Public Class DxfAndComboTests
 
         Dim pairs = SaveAndRead(drawing)
         Dim line = pairs.FindIndex(Function(p) p.Item2 = "LINE")
-        Dim coordinates = pairs.Skip(line).Where(Function(p) p.Item1 = 10 OrElse p.Item1 = 20 OrElse p.Item1 = 11 OrElse p.Item1 = 21).Take(4).Select(Function(p) CDbl(Val(p.Item2)))
+        Dim coordinates = pairs.Skip(line).Where(Function(p) p.Item1 = 10 OrElse p.Item1 = 20 OrElse p.Item1 = 11 OrElse p.Item1 = 21).Take(4).Select(Function(p) Val(p.Item2))
         Assert.Equal({11.0, 21.0, 16.0, 21.0}, coordinates)
         Assert.Equal(New RectangleF(11, 21, 5, 0), drawing.DrawingBounds)
         drawing.DrawLine(1, 1, 2, 0)

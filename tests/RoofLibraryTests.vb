@@ -1,5 +1,5 @@
 ''' <summary>
-''' Roof_Library part 1: the gable, shed, saltbox and gambrel roofs against hand calculations
+''' Roof_Library's gable, shed, saltbox and gambrel roofs against hand calculations
 ''' (t = 6/12 gives k = √1.25 = 1.118034), and the rules they rest on.
 ''' </summary>
 Public Class RoofLibraryTests

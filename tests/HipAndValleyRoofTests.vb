@@ -1,10 +1,10 @@
 ''' <summary>
-''' Roof_Library part 2: the hip, valley, blind valley, polygon and bay roofs against hand
+''' Roof_Library's hip, valley, blind valley, polygon and bay roofs against hand
 ''' calculations and the framing-square tables (12/12 hip: 20.78 per foot of run, side cut 39.23°,
 ''' jacks 22 5/8 apart at 16 in; 6/12 valley: 18.00 per foot, jacks 17 7/8 apart, side cut 41.81°),
 ''' and the rules they rest on. Commons 2x8, hips and valleys 2x10, ridge 1 1/2 in, overhang 12 in.
 ''' </summary>
-Public Class RoofLibraryPart2Tests
+Public Class HipAndValleyRoofTests
 
     Private Shared ReadOnly Sqrt2 As Single = CSng(Math.Sqrt(2))
 
